@@ -1,0 +1,52 @@
+Partial Class AlarmForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TabControlSetting As System.Windows.Forms.TabControl
+    Friend WithEvents TabPageAlarm As System.Windows.Forms.TabPage
+    Friend WithEvents ButtonClose As System.Windows.Forms.Button
+    Friend WithEvents GroupBoxAlarmStatus As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBoxAlarmCycle As System.Windows.Forms.GroupBox
+    Friend WithEvents RadioButtonAlarmCycleYear As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonAlarmCycleMonth As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonAlarmCycleWeek As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonAlarmCycleDay As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonAlarmCycleOnce As System.Windows.Forms.RadioButton
+    Friend WithEvents LabelAlarmTitle As System.Windows.Forms.Label
+    Friend WithEvents TextBoxAlarmName As System.Windows.Forms.TextBox
+    Friend WithEvents RadioButtonAlarmStatusDisable As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonAlarmStatusDone As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonAlarmStatusEnable As System.Windows.Forms.RadioButton
+    Friend WithEvents ButtonAlarmDelete As System.Windows.Forms.Button
+    Friend WithEvents ButtonAlarmUpdate As System.Windows.Forms.Button
+    Friend WithEvents ButtonAlarmAdd As System.Windows.Forms.Button
+    Friend WithEvents LabelAlarmGuide As System.Windows.Forms.Label
+    Friend WithEvents DataGridViewAlarm As System.Windows.Forms.DataGridView
+    Friend WithEvents TabPageSystem As System.Windows.Forms.TabPage
+    Friend WithEvents LabelKihon As System.Windows.Forms.Label
+    Friend WithEvents CheckBoxStartUpReg As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBoxAlarm As System.Windows.Forms.GroupBox
+    Friend WithEvents DateTimePickerAlarm As System.Windows.Forms.DateTimePicker
+    Friend WithEvents ToolTipHelp As System.Windows.Forms.ToolTip
+    Friend WithEvents GroupBoxAlarmSound As System.Windows.Forms.GroupBox
+    Friend WithEvents RadioButtonSoundNone As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonSound4 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonSound3 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonSound2 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonSound1 As System.Windows.Forms.RadioButton
+    Friend WithEvents ButtonInputReset As System.Windows.Forms.Button
+    Friend WithEvents ButtonRegist As System.Windows.Forms.Button
+    Friend WithEvents TextBoxRegist As System.Windows.Forms.TextBox
+    Friend WithEvents LabelRegist As System.Windows.Forms.Label
+    Friend WithEvents LabelRegisted As System.Windows.Forms.Label
+    Friend WithEvents LabelStartUp As System.Windows.Forms.Label
+    Friend WithEvents ButtonStartUpBoot As System.Windows.Forms.Button
+    Friend WithEvents CheckBoxListFilterEnable As System.Windows.Forms.CheckBox
+    Friend WithEvents ButtonDoneDelete As System.Windows.Forms.Button
+    Friend WithEvents LabelMaintenance As System.Windows.Forms.Label
+    Friend WithEvents ButtonAlarmNameSearch As System.Windows.Forms.Button
+    Friend WithEvents TextBoxAlarmNameSearch As System.Windows.Forms.TextBox
+    Friend WithEvents LabelAlarmNameSearch As System.Windows.Forms.Label
+    Friend WithEvents ButtonAlarmNameSearchReset As System.Windows.Forms.Button
+    Friend WithEvents ButtonDisableDelete As System.Windows.Forms.Button
+    Friend WithEvents LabelMaintenanceDelete As System.Windows.Forms.Label
+End Class
