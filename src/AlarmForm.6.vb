@@ -4,8 +4,6 @@ Partial Public Class AlarmForm
     Inherits Form
 
     '定数定義
-    ''' <summary>アラーム名の最大文字数</summary>
-    Friend Const DesignHeightAlarm As Integer = &H5000
 
     'クラス定義
 
@@ -416,7 +414,7 @@ Partial Public Class AlarmForm
                         ' column.
                         strText += CStr(IIf(IsNothing(Me.AlarmGrid.Rows(rows).Cells(cols)), "", Me.AlarmGrid.Rows(rows).Cells(cols).Value.ToString)) & vbCrLf
                     ElseIf cols = 0 OrElse cols = 5 OrElse cols = 6 Then
-                        strText += Messages.EscapeText(Me.AlarmGrid.Rows(rows).Cells(cols).Value.ToString(), True) & vbTab
+                        strText += Messages.EncodeText(Me.AlarmGrid.Rows(rows).Cells(cols).Value.ToString(), True) & vbTab
                     Else
                         strText += Me.AlarmGrid.Rows(rows).Cells(cols).Value.ToString() & vbTab
                     End If

@@ -249,20 +249,4 @@ Partial Public Class AlarmForm
             MyBase.Dispose(disposing)
         End Try
     End Sub
-
-    <System.Runtime.InteropServices.DllImport("user32.dll", EntryPoint:="GetSystemMenu")>
-    Public Shared Function GetSystemMenu(ByVal hWnd As System.IntPtr, ByVal bRevert As Boolean) As System.IntPtr
-    End Function
-
-    <System.Runtime.InteropServices.DllImport("user32.dll", EntryPoint:="GetMenuItemCount")>
-    Public Shared Function GetMenuItemCount(ByVal hMenu As System.IntPtr) As Integer
-    End Function
-
-    <System.Runtime.InteropServices.DllImport("user32.dll", EntryPoint:="DrawMenuBar")>
-    Public Shared Function DrawMenuBar(ByVal hWnd As System.IntPtr) As Boolean
-    End Function
-
-    <System.Runtime.InteropServices.DllImport("user32.dll", EntryPoint:="RemoveMenu")>
-    Public Shared Function RemoveMenu(ByVal hMenu As System.IntPtr, ByVal uPosition As Integer, ByVal uFlags As Integer) As Boolean
-    End Function
 End Class
