@@ -142,7 +142,7 @@ Public Class AlarmCsvExportForm
 
             'くるくる回る待機中メッセージを表示するフォーム制御中の場合
 
-            ownerForm.Messages.ShowMessage(ownerForm.DataService.GetMessageText(209), MessageBoxIcon.Error)
+            ownerForm.Messages.ShowMessage(ownerForm.DataService.GetLocalizedMessage(209), MessageBoxIcon.Error)
             Return
 
         End If
@@ -155,14 +155,14 @@ Public Class AlarmCsvExportForm
                 ' A path typed into the box never passes through the dialog's OverwritePrompt, so
                 ' an existing file is confirmed here. A path picked with the dialog is therefore
                 ' confirmed twice.
-                If ownerForm.Messages.ShowMessage(ownerForm.DataService.GetMessageText(211), MessageBoxIcon.Question, MessageBoxButtons.YesNo) = DialogResult.No Then
+                If ownerForm.Messages.ShowMessage(ownerForm.DataService.GetLocalizedMessage(211), MessageBoxIcon.Question, MessageBoxButtons.YesNo) = DialogResult.No Then
                     Return
                 End If
             End If
 
         Catch exp As Exception
             ' After this message the export still goes on.
-            ownerForm.Messages.ShowMessage(ownerForm.DataService.GetMessageText(304), MessageBoxIcon.Exclamation)
+            ownerForm.Messages.ShowMessage(ownerForm.DataService.GetLocalizedMessage(304), MessageBoxIcon.Exclamation)
         End Try
 
         'くるくる回る待機中メッセージを表示するフォーム制御中にする
@@ -208,7 +208,7 @@ Public Class AlarmCsvExportForm
                         Case 5
                             csvText = csvText & """優先度"""
                         Case 6
-                            csvText = csvText & """" & ownerForm.Options.NoticeColumnTitle & """"
+                            csvText = csvText & """" & ownerForm.Options.ColumnAny1Name & """"
                         Case 7
                             csvText = csvText & """完了日付"""
 
@@ -254,7 +254,7 @@ Public Class AlarmCsvExportForm
                         Case 4
                             csvText = csvText & """優先度"""
                         Case 5
-                            csvText = csvText & """" & ownerForm.Options.NoticeColumnTitle & """"
+                            csvText = csvText & """" & ownerForm.Options.ColumnAny1Name & """"
                         Case 6
                             csvText = csvText & """完了日付"""
                         Case 7
@@ -458,7 +458,7 @@ Public Class AlarmCsvExportForm
 
             ' Finally always re-enables the controls, saves the settings and clears the wait flag,
             ' whether or not the write succeeded.
-            ownerForm.Messages.ShowMessage(ownerForm.DataService.GetMessageText(304), MessageBoxIcon.Error)
+            ownerForm.Messages.ShowMessage(ownerForm.DataService.GetLocalizedMessage(304), MessageBoxIcon.Error)
 
         Finally
 
@@ -506,7 +506,7 @@ Public Class AlarmCsvExportForm
             Else
                 CheckBoxOutPutCSVTargetDate.Checked = False
             End If
-            DateTimePickerOutPutCSVTargetDate.Value = ownerForm.Options.OutputCsvTargetDateValue
+            DateTimePickerOutPutCSVTargetDate.Value = ownerForm.Options.OutputCsvTargetDateText
             '出力形式
             If ownerForm.Options.OutputCsvDelimiterComma = True Then
                 ' Both radios share one group box, so checking one unchecks the other. If both
@@ -583,7 +583,7 @@ Public Class AlarmCsvExportForm
             ' The picker date is saved only when the path box is not empty. CStr writes it in the
             ' current culture's format.
             If String.IsNullOrEmpty(TextBoxOutPutCSVFilePath.Text) = False Then
-                ownerForm.Options.OutputCsvTargetDateValue = CStr(DateTimePickerOutPutCSVTargetDate.Value)
+                ownerForm.Options.OutputCsvTargetDateText = CStr(DateTimePickerOutPutCSVTargetDate.Value)
             End If
             '出力形式
             If RadioButtonOutPutCSVDelimiterComma.Checked = True Then
@@ -692,20 +692,20 @@ Public Class AlarmCsvExportForm
             ToolTipHelp.AutoPopDelay = 12000
 
             '各コントロールに対するヘルプの設定
-            Me.ToolTipHelp.SetToolTip(Me.CheckBoxOutPutCSVTargetEnable, ownerForm.DataService.GetMessageText(140))
-            Me.ToolTipHelp.SetToolTip(Me.CheckBoxOutPutCSVTargetDone, ownerForm.DataService.GetMessageText(141))
-            Me.ToolTipHelp.SetToolTip(Me.CheckBoxOutPutCSVTargetDisable, ownerForm.DataService.GetMessageText(142))
-            Me.ToolTipHelp.SetToolTip(Me.CheckBoxOutPutCSVTargetDate, ownerForm.DataService.GetMessageText(143))
-            Me.ToolTipHelp.SetToolTip(Me.DateTimePickerOutPutCSVTargetDate, ownerForm.DataService.GetMessageText(144))
-            Me.ToolTipHelp.SetToolTip(Me.RadioButtonOutPutCSVDelimiterComma, ownerForm.DataService.GetMessageText(145))
-            Me.ToolTipHelp.SetToolTip(Me.RadioButtonOutPutCSVDelimiterTab, ownerForm.DataService.GetMessageText(146))
-            Me.ToolTipHelp.SetToolTip(Me.CheckBoxOutPutCSVConvCode, ownerForm.DataService.GetMessageText(147))
-            Me.ToolTipHelp.SetToolTip(Me.CheckBoxOutPutCSVDateToText, ownerForm.DataService.GetMessageText(148))
-            Me.ToolTipHelp.SetToolTip(Me.CheckBoxOutPutCSVLastColumn, ownerForm.DataService.GetMessageText(149))
-            Me.ToolTipHelp.SetToolTip(Me.TextBoxOutPutCSVFilePath, ownerForm.DataService.GetMessageText(150))
-            Me.ToolTipHelp.SetToolTip(Me.ButtonOutPutCSVFilePath, ownerForm.DataService.GetMessageText(150))
-            Me.ToolTipHelp.SetToolTip(Me.ButtonOutPutCSVExec, ownerForm.DataService.GetMessageText(151))
-            Me.ToolTipHelp.SetToolTip(Me.ButtonOutPutCSVCancel, ownerForm.DataService.GetMessageText(152))
+            Me.ToolTipHelp.SetToolTip(Me.CheckBoxOutPutCSVTargetEnable, ownerForm.DataService.GetLocalizedMessage(140))
+            Me.ToolTipHelp.SetToolTip(Me.CheckBoxOutPutCSVTargetDone, ownerForm.DataService.GetLocalizedMessage(141))
+            Me.ToolTipHelp.SetToolTip(Me.CheckBoxOutPutCSVTargetDisable, ownerForm.DataService.GetLocalizedMessage(142))
+            Me.ToolTipHelp.SetToolTip(Me.CheckBoxOutPutCSVTargetDate, ownerForm.DataService.GetLocalizedMessage(143))
+            Me.ToolTipHelp.SetToolTip(Me.DateTimePickerOutPutCSVTargetDate, ownerForm.DataService.GetLocalizedMessage(144))
+            Me.ToolTipHelp.SetToolTip(Me.RadioButtonOutPutCSVDelimiterComma, ownerForm.DataService.GetLocalizedMessage(145))
+            Me.ToolTipHelp.SetToolTip(Me.RadioButtonOutPutCSVDelimiterTab, ownerForm.DataService.GetLocalizedMessage(146))
+            Me.ToolTipHelp.SetToolTip(Me.CheckBoxOutPutCSVConvCode, ownerForm.DataService.GetLocalizedMessage(147))
+            Me.ToolTipHelp.SetToolTip(Me.CheckBoxOutPutCSVDateToText, ownerForm.DataService.GetLocalizedMessage(148))
+            Me.ToolTipHelp.SetToolTip(Me.CheckBoxOutPutCSVLastColumn, ownerForm.DataService.GetLocalizedMessage(149))
+            Me.ToolTipHelp.SetToolTip(Me.TextBoxOutPutCSVFilePath, ownerForm.DataService.GetLocalizedMessage(150))
+            Me.ToolTipHelp.SetToolTip(Me.ButtonOutPutCSVFilePath, ownerForm.DataService.GetLocalizedMessage(150))
+            Me.ToolTipHelp.SetToolTip(Me.ButtonOutPutCSVExec, ownerForm.DataService.GetLocalizedMessage(151))
+            Me.ToolTipHelp.SetToolTip(Me.ButtonOutPutCSVCancel, ownerForm.DataService.GetLocalizedMessage(152))
 
         Catch exp As Exception
 

@@ -41,7 +41,7 @@ Partial Public Class AlarmForm
             ' When the settings file cannot be read, Options keep the values set by
             ' InitDefaultSettings.
             If Messages.loadCSV(Searches.EnvFilePath, items, True) = False Then
-                Call Messages.MessageBoxShowError(DataService.GetLocalizedMessage(301), MessageBoxIcon.Exclamation)
+                Call Messages.ShowMessage(DataService.GetLocalizedMessage(301), MessageBoxIcon.Exclamation)
             Else
                 DataService.CopySettings(DataService.ParseSettings(items), Options)
             End If
@@ -56,7 +56,7 @@ Partial Public Class AlarmForm
                 ' same name is running. End stops the application at once after Close.
                 If System.Diagnostics.Process.GetProcessesByName(
             System.Diagnostics.Process.GetCurrentProcess.ProcessName).Length > 1 Then
-                    Messages.MessageBoxShowError(DataService.GetLocalizedMessage(206), MessageBoxIcon.Error)
+                    Messages.ShowMessage(DataService.GetLocalizedMessage(206), MessageBoxIcon.Error)
                     Me.Close()
                     End
                 End If
@@ -90,14 +90,14 @@ Partial Public Class AlarmForm
                 Dim sr As New System.IO.StreamReader(filename, System.Text.Encoding.UTF8)
                 strBuffer = sr.ReadToEnd()
                 sr.Close()
-                DataService.FillGridFromText(DataGridViewAlarm, Messages.SplitAlarmCsv(strBuffer), Searches)
+                DataService.FillGridFromText(DataGridViewAlarm, Messages.DecodeText(strBuffer), Searches)
                 CopyRowsToBackup()
 
                 ' With the filter flag on, the checkbox handler is called directly with Nothing
                 ' arguments, so it must not rely on sender or e.
                 If Options.RumblingAlarmSearchFlag = True Then
                     'アラームフィルター機能が有効の場合、有効表示
-                    CheckBoxListFilterEnable_CheckedChanged(Nothing, Nothing)
+                    ApplyAlarmFilter(Nothing, Nothing)
                     If String.IsNullOrEmpty(Searches.SearchTerms(0)) = False Then
                         ' Because of that extra empty slot, Length - 2 picks the last saved term.
                         ' With four elements, that is index 2.
@@ -114,7 +114,7 @@ Partial Public Class AlarmForm
                     'アラームフィルター機能解除
                     Searches.IsSilent = True
                     'アラームフィルター機能が無効の場合、すべて表示（アラームソートを実施)
-                    DateTimePickerCategory_ValueSort(Nothing, Nothing)
+                    ReapplySort(Nothing, Nothing)
                 End If
             End If
 
@@ -240,7 +240,7 @@ Partial Public Class AlarmForm
         ' IsModified blocks a second add while one is running. This exit is outside Try, so the
         ' Finally block does not clear the flag the running add still owns.
         If Searches.IsModified = True Then
-            Messages.MessageBoxShowError(DataService.GetLocalizedMessage(209), MessageBoxIcon.Error)
+            Messages.ShowMessage(DataService.GetLocalizedMessage(209), MessageBoxIcon.Error)
             Exit Sub
         End If
 
@@ -264,13 +264,13 @@ Partial Public Class AlarmForm
 
             '同名アラームが存在する場合はエラー
             If ContainsAlarmName(AlarmGrid, GetAlarmNameOrDefault()) = True Then
-                Messages.MessageBoxShowError(DataService.GetLocalizedMessage(202), MessageBoxIcon.Error)
+                Messages.ShowMessage(DataService.GetLocalizedMessage(202), MessageBoxIcon.Error)
                 Exit Sub
             End If
 
             '表示件数が最大値に達している場合はエラー
             If AlarmGrid.Rows.Count >= DesignWidthAlarm Then
-                Messages.MessageBoxShowError(DataService.GetLocalizedMessage(203), MessageBoxIcon.Error)
+                Messages.ShowMessage(DataService.GetLocalizedMessage(203), MessageBoxIcon.Error)
                 Exit Sub
             End If
 

@@ -2,21 +2,21 @@ Partial Public Class AlarmForm
     Inherits Form
 
     ''' <summary>
-    ''' Edits the alarm selected in Input.SelectedAlarmName. The full list (AlarmGrid) and the shown
+    ''' Edits the alarm selected in Input.Id. The full list (AlarmGrid) and the shown
     ''' list (DataGridViewAlarm) are updated in separate passes, so both need the same new values.
     ''' </summary>
     Private Sub ButtonAlarmUpdate_Click(sender As Object, e As EventArgs) Handles ButtonAlarmUpdate.Click
 
         '03.10.2019 Alarm update
 
-        If Searches.IsProcessing Then
-            ' Every handler here checks and sets Searches.IsProcessing, so only one grid operation
+        If Searches.IsModified Then
+            ' Every handler here checks and sets Searches.IsModified, so only one grid operation
             ' runs at a time. Each Finally clears it again.
             Messages.ShowMessage(DataService.GetLocalizedMessage(209), MessageBoxIcon.Error)
             Exit Sub
         End If
 
-        Searches.IsProcessing = True
+        Searches.IsModified = True
 
         ButtonAlarmAdd.Enabled = False
         ButtonAlarmUpdate.Enabled = False
@@ -31,17 +31,17 @@ Partial Public Class AlarmForm
             Dim alarmExists As Boolean
             ' The name is looked up in the shown list, not the full list. An alarm hidden by the
             ' current search or filter is treated as missing.
-            alarmExists = ContainsAlarmName(DataGridViewAlarm, Input.SelectedAlarmName)
+            alarmExists = ContainsAlarmName(DataGridViewAlarm, Input.Id)
             If alarmExists Then
 
                 ' There is no Exit For. Every row whose name equals the old name gets the new
                 ' values.
                 For i1 As Integer = 0 To AlarmGrid.Rows.Count - 1
-                    If Object.Equals(AlarmGrid.Rows(i1).Cells(0).Value, Input.SelectedAlarmName) Then
+                    If Object.Equals(AlarmGrid.Rows(i1).Cells(0).Value, Input.Id) Then
 
                         ' Renaming to a name that already exists in the full list is refused.
                         ' Keeping the same name passes. And evaluates both sides.
-                        If Not String.Equals(Input.SelectedAlarmName, GetAlarmNameOrDefault()) And ContainsAlarmName(AlarmGrid, GetAlarmNameOrDefault()) Then
+                        If Not String.Equals(Input.Id, GetAlarmNameOrDefault()) And ContainsAlarmName(AlarmGrid, GetAlarmNameOrDefault()) Then
                             Messages.ShowMessage(DataService.GetLocalizedMessage(204), MessageBoxIcon.Error)
                             ' Exit Sub inside Try still runs Finally. Update and Delete stay
                             ' disabled on this path.
@@ -70,7 +70,7 @@ Partial Public Class AlarmForm
                 ' unchanged, so they are matched by the old name again.
                 For i2 As Integer = 0 To DataGridViewAlarm.Rows.Count - 1
 
-                    If Object.Equals(DataGridViewAlarm.Rows(i2).Cells(0).Value, Input.SelectedAlarmName) Then
+                    If Object.Equals(DataGridViewAlarm.Rows(i2).Cells(0).Value, Input.Id) Then
 
                         DataGridViewAlarm.Rows(i2).Cells(0).Value = GetAlarmNameOrDefault()
                         '03.10.2019
@@ -113,7 +113,7 @@ Partial Public Class AlarmForm
             DataGridViewAlarm.Enabled = True
             ButtonStartUpBoot.Enabled = True
             ButtonDoneDelete.Enabled = True
-            Searches.IsProcessing = False
+            Searches.IsModified = False
         End Try
 
     End Sub
@@ -125,12 +125,12 @@ Partial Public Class AlarmForm
 
         'Delete alarm
 
-        If Searches.IsProcessing Then
+        If Searches.IsModified Then
             Messages.ShowMessage(DataService.GetLocalizedMessage(209), MessageBoxIcon.Error)
             Exit Sub
         End If
 
-        Searches.IsProcessing = True
+        Searches.IsModified = True
         Searches.IsDeleting = True
 
         ButtonAlarmAdd.Enabled = False
@@ -149,7 +149,7 @@ Partial Public Class AlarmForm
 
             ' Comparing a String with Nothing treats Nothing as "". So this is true only for a
             ' non-empty selection that differs from the typed name.
-            If Input.SelectedAlarmName <> Nothing And Not String.Equals(Input.SelectedAlarmName, alarmName) Then
+            If Input.Id <> Nothing And Not String.Equals(Input.Id, alarmName) Then
                 ' Only a warning. The delete still goes ahead with the typed name.
                 Messages.ShowMessage(DataService.GetLocalizedMessage(207), MessageBoxIcon.Warning)
             End If
@@ -193,7 +193,7 @@ Partial Public Class AlarmForm
             ButtonStartUpBoot.Enabled = True
             ButtonDoneDelete.Enabled = True
             Searches.IsDeleting = False
-            Searches.IsProcessing = False
+            Searches.IsModified = False
         End Try
     End Sub
 
@@ -203,16 +203,16 @@ Partial Public Class AlarmForm
     Private Sub ButtonAlarmNameSearchReset_Click(sender As Object, e As EventArgs) Handles ButtonAlarmNameSearchReset.Click
 
         '05.09.2019
-        If Searches.IsProcessing Then
+        If Searches.IsModified Then
             Messages.ShowMessage(DataService.GetLocalizedMessage(209), MessageBoxIcon.Error)
             Exit Sub
         End If
 
-        Searches.IsProcessing = True
+        Searches.IsModified = True
         Searches.IsSearching = True
 
         '09.09.2019
-        Options.RumblingSearchActive = False
+        Options.RumblingAlarmSearchFlag = False
         '23.09.2019
         Searches.IsRumblingSearch = False
 
@@ -221,10 +221,10 @@ Partial Public Class AlarmForm
             '18.02.2021
             Dim iRowIndex As Integer = -1
 
-            Options.SearchText = ""
+            Options.AlarmNameSearchText = ""
             ' The history always ends in one empty slot. Reset leaves just that slot: {""}.
-            ReDim Searches.SearchHistory(0)
-            Searches.SearchHistory(0) = ""
+            ReDim Searches.SearchTerms(0)
+            Searches.SearchTerms(0) = ""
             '23.09.2019
             TextBoxAlarmNameSearch.Clear()
             ButtonAlarmNameSearch.Enabled = False
@@ -275,7 +275,7 @@ Partial Public Class AlarmForm
 
             ColorizeRows(DataGridViewAlarm)
 
-            Searches.IsProcessing = False
+            Searches.IsModified = False
         End Try
 
 
@@ -284,7 +284,7 @@ Partial Public Class AlarmForm
         Try
             If CheckBoxListFilterEnable.Checked = True Then
                 '09.09.2019
-                Options.FilterApplied = False
+                Options.FilterEnable = False
                 ApplyAlarmFilter(Nothing, Nothing)
             End If
 
@@ -315,27 +315,27 @@ Partial Public Class AlarmForm
                 e.SuppressKeyPress = True
             ElseIf e.KeyCode = Keys.F2 Then
 
-                If Not Searches.IsProcessing Then
+                If Not Searches.IsModified Then
                     ' Key auto-repeat fires KeyDown again while F2 is held. This flag stops the
                     ' saved text from being overwritten by the history text.
                     If Not Searches.IsShowingHistory Then
                         Try
 
-                            Searches.IsProcessing = True
+                            Searches.IsModified = True
                             Searches.IsShowingHistory = True
 
                             '23.09.2019
                             ButtonAlarmNameSearch.Enabled = False
 
                             '16.02.2021
-                            If Not String.IsNullOrEmpty(Searches.SearchHistory(0)) Then
+                            If Not String.IsNullOrEmpty(Searches.SearchTerms(0)) Then
                                 ' Stops before the trailing empty slot. For example
                                 ' {"pump","valve",""} gives "pump valve".
-                                For i1 As Integer = 0 To Searches.SearchHistory.Length - 2
+                                For i1 As Integer = 0 To Searches.SearchTerms.Length - 2
                                     If i1 = 0 Then
-                                        historyText = Searches.SearchHistory(i1)
+                                        historyText = Searches.SearchTerms(i1)
                                     Else
-                                        historyText = historyText + Space(1) + Searches.SearchHistory(i1)
+                                        historyText = historyText + Space(1) + Searches.SearchTerms(i1)
                                     End If
                                 Next
                             End If
@@ -343,16 +343,16 @@ Partial Public Class AlarmForm
                             ' The history is shown only when the box has text. With an empty box,
                             ' KeyUp restores "".
                             If Not String.IsNullOrEmpty(TextBoxAlarmNameSearch.Text) Then
-                                Searches.SavedSearchText = TextBoxAlarmNameSearch.Text
+                                Searches.SearchText = TextBoxAlarmNameSearch.Text
                                 TextBoxAlarmNameSearch.Text = historyText
                             Else
-                                Searches.SavedSearchText = ""
+                                Searches.SearchText = ""
                             End If
 
 
                         Catch ex As Exception
                         Finally
-                            Searches.IsProcessing = False
+                            Searches.IsModified = False
                         End Try
 
                     End If
@@ -376,7 +376,7 @@ Partial Public Class AlarmForm
 
             If e.KeyData = Keys.F2 Then
                 If Searches.IsShowingHistory Then
-                    TextBoxAlarmNameSearch.Text = Searches.SavedSearchText
+                    TextBoxAlarmNameSearch.Text = Searches.SearchText
                     ButtonAlarmNameSearch.Enabled = True
                     Searches.IsShowingHistory = False
                 End If
@@ -391,20 +391,20 @@ Partial Public Class AlarmForm
 
         'One click (One time)
         If Not Searches.IsRumblingSearch Then
-            If Searches.SearchHistory.Length > 1 Then
-                If String.Equals(TextBoxAlarmNameSearch.Text, Searches.SearchHistory(Searches.SearchHistory.Length - 2)) Then
+            If Searches.SearchTerms.Length > 1 Then
+                If String.Equals(TextBoxAlarmNameSearch.Text, Searches.SearchTerms(Searches.SearchTerms.Length - 2)) Then
                     Exit Sub
                 End If
             End If
         End If
 
         '06.09.2019
-        If Searches.IsProcessing Then
+        If Searches.IsModified Then
             Messages.ShowMessage(DataService.GetLocalizedMessage(209), MessageBoxIcon.Error)
             Exit Sub
         End If
 
-        Searches.IsProcessing = True
+        Searches.IsModified = True
         Searches.IsSearching = True
 
         ButtonAlarmNameSearch.Enabled = False
@@ -425,22 +425,22 @@ Partial Public Class AlarmForm
                     UpdateSearchHistory()
 
                 ElseIf Searches.IsRumblingSearch Then
-                    If Options.RumblingSearchActive Then
+                    If Options.RumblingAlarmSearchFlag Then
                         '18.02.2021
                         UpdateSearchHistory()
                     End If
                 End If
             Else
                 '02.03.2021
-                If Searches.SearchHistory.Length > DefaultMarginAlarm Then
+                If Searches.SearchTerms.Length > DefaultMarginAlarm Then
                     Messages.ShowMessage(DataService.GetLocalizedMessage(212), MessageBoxIcon.Warning)
                     Exit Try
                 End If
 
-                Searches.SearchHistory(Searches.SearchHistory.Length - 1) = TextBoxAlarmNameSearch.Text
+                Searches.SearchTerms(Searches.SearchTerms.Length - 1) = TextBoxAlarmNameSearch.Text
                 ' ReDim Preserve x(n) makes n the upper bound. For example {"a",""} becomes
                 ' {"a","b"}, then {"a","b",""}, keeping one empty slot at the end.
-                ReDim Preserve Searches.SearchHistory(Searches.SearchHistory.Length)
+                ReDim Preserve Searches.SearchTerms(Searches.SearchTerms.Length)
             End If
 
             DataGridViewAlarm.ClearSelection()
@@ -456,19 +456,19 @@ Partial Public Class AlarmForm
             ButtonRumblingAlarmSearch.Enabled = True
             CheckBoxListFilterEnable.Enabled = True
             '23.09.2019
-            Options.RumblingSearchActive = False
+            Options.RumblingAlarmSearchFlag = False
             Searches.IsRumblingSearch = False
 
             ColorizeRows(DataGridViewAlarm)
 
             '06.09.2019
-            Searches.IsProcessing = False
+            Searches.IsModified = False
         End Try
 
         Try
             ' A combined search does not reapply the list filter.
             If CheckBoxListFilterEnable.Checked And Not Searches.IsCombinedSearch Then
-                Options.FilterApplied = False
+                Options.FilterEnable = False
                 ApplyAlarmFilter(Nothing, Nothing)
             End If
         Catch ex As Exception
@@ -482,16 +482,16 @@ Partial Public Class AlarmForm
     ''' Shows only the alarms that are due now and ignores the list filter checkbox.
     ''' </summary>
     Private Sub ButtonRumblingAlarmSearch_Click(sender As Object, e As EventArgs) Handles ButtonRumblingAlarmSearch.Click
-        If Searches.IsProcessing Then
+        If Searches.IsModified Then
             Messages.ShowMessage(DataService.GetLocalizedMessage(209), MessageBoxIcon.Error)
             Exit Sub
         End If
 
-        Searches.IsProcessing = True
+        Searches.IsModified = True
 
         ' These flags and the yellow-green button stay set after this handler ends. The next name
         ' search or a reset clears them.
-        Options.RumblingSearchActive = True
+        Options.RumblingAlarmSearchFlag = True
         Searches.IsRumblingSearch = True
 
         ButtonAlarmNameSearch.Enabled = False
@@ -553,7 +553,7 @@ Partial Public Class AlarmForm
 
             ColorizeRows(DataGridViewAlarm)
 
-            Searches.IsProcessing = False
+            Searches.IsModified = False
         End Try
 
     End Sub

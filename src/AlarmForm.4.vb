@@ -6,9 +6,9 @@ Partial Public Class AlarmForm
   Private Sub StartUpRegChanged(sender As Object, e As EventArgs) Handles CheckBoxStartUpReg.CheckedChanged
     Try
       If CheckBoxStartUpReg.Checked Then
-        Options.StartUpBoot = True
+        Options.StartUpFlag = True
       Else
-        Options.StartUpBoot = False
+        Options.StartUpFlag = False
       End If
 
     Catch ex As Exception
@@ -21,9 +21,9 @@ Partial Public Class AlarmForm
       ' CheckedChanged also fires on the button being unchecked. This test makes only the newly
       ' selected one act.
       If RadioButtonSoundNone.Checked Then
-        Options.SoundFunc = 0
+        Options.AlarmSoundId = 0
         ' In test mode the setting changes but no sound plays or stops.
-        If Not Searches.TestMode Then
+        If Not Searches.IsEnabled Then
           ' サウンドを停止する
           My.Computer.Audio.Stop()
         End If
@@ -39,9 +39,9 @@ Partial Public Class AlarmForm
   Private Sub SoundOneSelected(sender As Object, e As EventArgs) Handles RadioButtonSound1.CheckedChanged
     Try
       If RadioButtonSound1.Checked Then
-        Options.SoundFunc = 1
-        If Not Searches.TestMode Then
-          DataService.playSound(Options.SoundFunc)
+        Options.AlarmSoundId = 1
+        If Not Searches.IsEnabled Then
+          DataService.playSound(Options.AlarmSoundId)
         End If
       End If
 
@@ -53,9 +53,9 @@ Partial Public Class AlarmForm
   Private Sub SoundTwoSelected(sender As Object, e As EventArgs) Handles RadioButtonSound2.CheckedChanged
     Try
       If RadioButtonSound2.Checked Then
-        Options.SoundFunc = 2
-        If Not Searches.TestMode Then
-          DataService.playSound(Options.SoundFunc)
+        Options.AlarmSoundId = 2
+        If Not Searches.IsEnabled Then
+          DataService.playSound(Options.AlarmSoundId)
         End If
       End If
 
@@ -67,9 +67,9 @@ Partial Public Class AlarmForm
   Private Sub SoundThreeSelected(sender As Object, e As EventArgs) Handles RadioButtonSound3.CheckedChanged
     Try
       If RadioButtonSound3.Checked Then
-        Options.SoundFunc = 3
-        If Not Searches.TestMode Then
-          DataService.playSound(Options.SoundFunc)
+        Options.AlarmSoundId = 3
+        If Not Searches.IsEnabled Then
+          DataService.playSound(Options.AlarmSoundId)
         End If
       End If
 
@@ -81,9 +81,9 @@ Partial Public Class AlarmForm
   Private Sub SoundFourSelected(sender As Object, e As EventArgs) Handles RadioButtonSound4.CheckedChanged
     Try
       If RadioButtonSound4.Checked Then
-        Options.SoundFunc = 4
-        If Not Searches.TestMode Then
-          DataService.playSound(Options.SoundFunc)
+        Options.AlarmSoundId = 4
+        If Not Searches.IsEnabled Then
+          DataService.playSound(Options.AlarmSoundId)
         End If
       End If
 
@@ -109,7 +109,7 @@ Partial Public Class AlarmForm
   Private Sub AnyColumnFilterChanged(sender As Object, e As EventArgs) Handles TextBoxColumnAny1.TextChanged
     Try
       ' Line breaks are removed before the text is stored in the settings.
-      Options.ColumnAny1Txt = RemoveLineBreaks(TextBoxColumnAny1.Text)
+      Options.ColumnAny1Name = RemoveLineBreaks(TextBoxColumnAny1.Text)
     Catch ex As Exception
 
     End Try
@@ -118,9 +118,9 @@ Partial Public Class AlarmForm
   Private Sub MultiProcChanged(sender As Object, e As EventArgs) Handles CheckBoxMultiProc.CheckedChanged
     Try
       If CheckBoxMultiProc.Checked Then
-        Options.MultiProcEnable = True
+        Options.MultiProcFlag = True
       Else
-        Options.MultiProcEnable = False
+        Options.MultiProcFlag = False
       End If
 
     Catch ex As Exception
@@ -141,16 +141,16 @@ Partial Public Class AlarmForm
   '********************************************************
   ' チェックボックス：リストフィルター行をクリック時の処理
   Private Sub ApplyAlarmFilter(sender As Object, e As EventArgs) Handles CheckBoxListFilterEnable.Click
-    If Searches.InProcess = True Then
+    If Searches.IsModified = True Then
       If CheckBoxListFilterEnable.Checked Then
         CheckBoxListFilterEnable.Checked = False
       End If
-      Options.ListFilterEnable = True
+      Options.FilterEnable = True
       ' 実行中のため処理中断
-      Call Messages.showMessageBox(DataService.getTxt(209), MessageBoxIcon.Error)
+      Call Messages.ShowMessage(DataService.GetLocalizedMessage(209), MessageBoxIcon.Error)
       Exit Sub
     Else
-      Searches.InProcess = True
+      Searches.IsModified = True
       ' List updates stay blocked until the second Finally, which also covers the search replay.
       Searches.NoAlarmListUpdate = True
     End If
@@ -176,10 +176,10 @@ Partial Public Class AlarmForm
       ' 選択行をクリア
       Me.DataGridViewAlarm.ClearSelection()
 
-      ' The toggle follows Options.ListFilterEnable, not the checkbox, which has already flipped
+      ' The toggle follows Options.FilterEnable, not the checkbox, which has already flipped
       ' by the time Click fires.
-      If Options.ListFilterEnable = False Then
-        Options.ListFilterEnable = True
+      If Options.FilterEnable = False Then
+        Options.FilterEnable = True
 
         'フィルターを適用する
         If Searches.FilterReloadEnable AndAlso Options.FilterLoadInProc Then
@@ -231,7 +231,7 @@ Partial Public Class AlarmForm
         End If
 
       Else
-        Options.ListFilterEnable = False
+        Options.FilterEnable = False
 
         'データグリッドビュー作成時に格納されたデータをすべて消し、復元する
         Me.DataGridViewAlarm.Rows.Clear()
@@ -275,25 +275,25 @@ Partial Public Class AlarmForm
       Call ColorizeRows(DataGridViewAlarm)
       ' The busy flag is cleared only after recoloring, so another handler cannot start
       ' mid-rebuild.
-      Searches.InProcess = False
+      Searches.IsModified = False
     End Try
 
     'フィルター初期設定状態にする
     Try
       ' A FilterOrder of length 1 holds no history. Length - 2 indexes the last entry before the
       ' trailing slot.
-      If Not Searches.FilterOrder.Length = 1 Then
-        If Not Searches.TestMode Then
-          If Not Searches.FilterCommitFailure And Not String.IsNullOrEmpty(Searches.FilterOrder(Searches.FilterOrder.Length - 2)) Then
+      If Not Searches.SearchTerms.Length = 1 Then
+        If Not Searches.IsEnabled Then
+          If Not Searches.FilterCommitFailure And Not String.IsNullOrEmpty(Searches.SearchTerms(Searches.SearchTerms.Length - 2)) Then
             ' History is replayed only after the filter was just turned off, i.e. when the full
             ' list was restored.
-            If Not Options.ListFilterEnable Then
+            If Not Options.FilterEnable Then
 
               ' The old entries are copied before FilterOrder is reset to a single empty slot, so
               ' the loop below reads the previous history.
-              Dim ttt(Searches.FilterOrder.Length - 1) As String
-              ttt = Searches.FilterOrder.Clone()
-              Searches.FilterOrder = New String(0) {}
+              Dim ttt(Searches.SearchTerms.Length - 1) As String
+              ttt = Searches.SearchTerms.Clone()
+              Searches.SearchTerms = New String(0) {}
               If Not String.IsNullOrEmpty(ttt(0)) Then
                 For iLoop = 0 To ttt.Length - 1
                   ' Replay stops at the first empty entry.
@@ -306,7 +306,7 @@ Partial Public Class AlarmForm
                     Exit For
                   End If
                   Me.TextBoxAlarmNameSearch.Text = ttt(iLoop)
-                  Me.PushButtonAlarmNameSearch(Nothing, Nothing)
+                  Me.ButtonAlarmNameSearch_Click(Nothing, Nothing)
                 Next
               End If
             End If
@@ -324,13 +324,13 @@ Partial Public Class AlarmForm
   '********************************************************
   ' 未完了を削除ボタン処理
   Private Sub DeleteIncompleteAlarms(sender As Object, e As EventArgs) Handles ButtonEnableDelete.Click
-    If Searches.InProcess = True Then
+    If Searches.IsModified = True Then
       ' 実行中のため処理中断
-      Call Messages.showMessageBox(DataService.getTxt(209), MessageBoxIcon.Error)
+      Call Messages.ShowMessage(DataService.GetLocalizedMessage(209), MessageBoxIcon.Error)
       Exit Sub
     Else
       ' Controls are disabled before the confirmation box so nothing can start while it is open.
-      Searches.InProcess = True
+      Searches.IsModified = True
       Me.TabControlSetting.Enabled = False
       Me.ButtonAlarmAdd.Enabled = False
       Me.ButtonAlarmUpdate.Enabled = False
@@ -344,7 +344,7 @@ Partial Public Class AlarmForm
     Try
 
       ' アラームデータを削除
-      If Messages.showMessageBox(DataService.getTxt(213), MessageBoxIcon.Question, MessageBoxButtons.YesNo) = DialogResult.Yes Then
+      If Messages.ShowMessage(DataService.GetLocalizedMessage(213), MessageBoxIcon.Question, MessageBoxButtons.YesNo) = DialogResult.Yes Then
         Call RemoveAlarmRows("未完了")
       End If
 
@@ -359,19 +359,19 @@ Partial Public Class AlarmForm
       Me.ButtonStartUpBoot.Enabled = True
       Me.ButtonDoneDelete.Enabled = True
       Me.ButtonDisableDelete.Enabled = True
-      Searches.InProcess = False
+      Searches.IsModified = False
     End Try
 
   End Sub
   '********************************************************
   ' 無効を削除ボタン処理
   Private Sub DeleteDisabledAlarms(sender As Object, e As EventArgs) Handles ButtonDisableDelete.Click
-    If Searches.InProcess = True Then
+    If Searches.IsModified = True Then
       ' 実行中のため処理中断
-      Call Messages.showMessageBox(DataService.getTxt(209), MessageBoxIcon.Error)
+      Call Messages.ShowMessage(DataService.GetLocalizedMessage(209), MessageBoxIcon.Error)
       Exit Sub
     Else
-      Searches.InProcess = True
+      Searches.IsModified = True
       Me.TabControlSetting.Enabled = False
       Me.ButtonAlarmAdd.Enabled = False
       Me.ButtonAlarmUpdate.Enabled = False
@@ -385,7 +385,7 @@ Partial Public Class AlarmForm
     Try
 
       ' アラームデータを削除
-      If Messages.showMessageBox(DataService.getTxt(210), MessageBoxIcon.Question, MessageBoxButtons.YesNo) = DialogResult.Yes Then
+      If Messages.ShowMessage(DataService.GetLocalizedMessage(210), MessageBoxIcon.Question, MessageBoxButtons.YesNo) = DialogResult.Yes Then
         Call RemoveAlarmRows("無効")
       End If
 
@@ -399,19 +399,19 @@ Partial Public Class AlarmForm
       Me.ButtonStartUpBoot.Enabled = True
       Me.ButtonDoneDelete.Enabled = True
       Me.ButtonDisableDelete.Enabled = True
-      Searches.InProcess = False
+      Searches.IsModified = False
     End Try
 
   End Sub
   '********************************************************
   ' 完了を削除ボタン処理
   Private Sub DeleteCompletedAlarms(sender As Object, e As EventArgs) Handles ButtonDoneDelete.Click
-    If Searches.InProcess = True Then
+    If Searches.IsModified = True Then
       ' 実行中のため処理中断
-      Call Messages.showMessageBox(DataService.getTxt(209), MessageBoxIcon.Error)
+      Call Messages.ShowMessage(DataService.GetLocalizedMessage(209), MessageBoxIcon.Error)
       Exit Sub
     Else
-      Searches.InProcess = True
+      Searches.IsModified = True
       Me.TabControlSetting.Enabled = False
       Me.ButtonAlarmAdd.Enabled = False
       Me.ButtonAlarmUpdate.Enabled = False
@@ -425,7 +425,7 @@ Partial Public Class AlarmForm
     Try
 
       ' アラームデータを削除
-      If Messages.showMessageBox(DataService.getTxt(208), MessageBoxIcon.Question, MessageBoxButtons.YesNo) = DialogResult.Yes Then
+      If Messages.ShowMessage(DataService.GetLocalizedMessage(208), MessageBoxIcon.Question, MessageBoxButtons.YesNo) = DialogResult.Yes Then
         Call RemoveAlarmRows("完了")
       End If
 
@@ -439,7 +439,7 @@ Partial Public Class AlarmForm
       Me.ButtonStartUpBoot.Enabled = True
       Me.ButtonDoneDelete.Enabled = True
       Me.ButtonDisableDelete.Enabled = True
-      Searches.InProcess = False
+      Searches.IsModified = False
     End Try
 
   End Sub
@@ -461,50 +461,50 @@ Partial Public Class AlarmForm
   Private Sub SaveAndClose(sender As Object, e As EventArgs) Handles ButtonClose.Click
     '設定をファイルに保存
     Dim strSetting As Dictionary(Of String, String) = New Dictionary(Of String, String)
-    If Searches.InProcess = True Then
+    If Searches.IsModified = True Then
       ' 実行中のため処理中断
-      Call Messages.showMessageBox(DataService.getTxt(209), MessageBoxIcon.Error)
+      Call Messages.ShowMessage(DataService.GetLocalizedMessage(209), MessageBoxIcon.Error)
       Exit Sub
     Else
-      Searches.InProcess = True
+      Searches.IsModified = True
     End If
     Try
       If Not SaveAlarmData() Then
-        Call Messages.showMessageBox(DataService.getTxt(303), MessageBoxIcon.Error)
+        Call Messages.ShowMessage(DataService.GetLocalizedMessage(303), MessageBoxIcon.Error)
         ' The throw jumps to Catch, which lets the user choose to close without saving.
         Throw New Exception("終了処理を中断しました。")
       End If
       ' The last slot of FilterOrder is never saved, because the loop stops at Length - 2. For
       ' {"a", "b", ""} the result is "a", CsvQuoteTabSeparator, "b".
-      If Searches.FilterOrder.Length > 1 Then
+      If Searches.SearchTerms.Length > 1 Then
         ' 検索履歴を設定に退避する
-        For ITERATOR = 0 To Searches.FilterOrder.Length - 2
+        For ITERATOR = 0 To Searches.SearchTerms.Length - 2
           ' An empty entry before the end clears the whole saved history rather than keeping the
           ' entries before it. For {"a", "", "x"} the result is "" and not "a".
-          If String.IsNullOrEmpty(Searches.FilterOrder(ITERATOR)) Then
-            Options.FilterOrder = ""
+          If String.IsNullOrEmpty(Searches.SearchTerms(ITERATOR)) Then
+            Options.AlarmNameSearchText = ""
             Exit For
           End If
           If ITERATOR = 0 Then
-            Options.FilterOrder = Searches.FilterOrder(ITERATOR)
+            Options.AlarmNameSearchText = Searches.SearchTerms(ITERATOR)
           Else
-            Options.FilterOrder = Options.FilterOrder & CsvQuoteTabSeparator & Searches.FilterOrder(ITERATOR)
+            Options.AlarmNameSearchText = Options.AlarmNameSearchText & CsvQuoteTabSeparator & Searches.SearchTerms(ITERATOR)
           End If
         Next
       Else
-        Options.FilterOrder = ""
+        Options.AlarmNameSearchText = ""
       End If
 
 
-      Options.FormCurrentWidth = Me.Width
-      Options.FormCurrentHeight = Me.Height
+      Options.FormWidth = Me.Width
+      Options.FormHeight = Me.Height
 
-      strSetting = DataService.getDictionaryFromFormSetting(Options)
+      strSetting = DataService.BuildSettingsMap(Options)
 
       ' A failed settings write only shows a message and does not stop the close.
-      If Not Messages.writeFileSetting(Searches.FileConfigCsv, strSetting) Then
+      If Not Messages.writeFileSetting(Searches.EnvFilePath, strSetting) Then
         ' ファイル書き出しに失敗しました
-        Call Messages.showMessageBox(DataService.getTxt(300), MessageBoxIcon.Error)
+        Call Messages.ShowMessage(DataService.GetLocalizedMessage(300), MessageBoxIcon.Error)
       End If
 
       ' アラームリストファイルを保存する
@@ -517,13 +517,13 @@ Partial Public Class AlarmForm
     Catch ex As Exception
       Dim result As DialogResult
       ' 例外が発生した時の処理
-      result = Messages.showMessageBox(DataService.getTxt(400), MessageBoxIcon.Question, MessageBoxButtons.YesNo)
+      result = Messages.ShowMessage(DataService.GetLocalizedMessage(400), MessageBoxIcon.Question, MessageBoxButtons.YesNo)
       If result = DialogResult.Yes Then
         Me.Close()
       End If
     Finally
       ' The busy flag is cleared on every path, including after Close or when the user declines.
-      Searches.InProcess = False
+      Searches.IsModified = False
     End Try
 
   End Sub
@@ -532,16 +532,16 @@ Partial Public Class AlarmForm
   ' 登録ボタン処理
   Private Sub LoadRegistration(sender As Object, e As EventArgs) Handles ButtonRegist.Click
     ' 入力されたログインIDを一時変数に保存
-    Searches.CurrentLoginId = TextBoxRegist.Text
+    Searches.Token = TextBoxRegist.Text
     Try
-      Call DataService.initExeMode()   ' モード初期化
+      Call DataService.InvokeFirstCallback()   ' モード初期化
       ' And evaluates both checks, and checkLogin runs only when both Id and devid are non-empty.
-      If Not String.IsNullOrEmpty(Options.Id) And Not String.IsNullOrEmpty(Options.devid) Then
-        Call DataService.checkLogin()   ' IDによるデバイス登録処理実行
+      If Not String.IsNullOrEmpty(Options.SerialId) And Not String.IsNullOrEmpty(Options.SerialPs) Then
+        Call DataService.InvokeSecondCallback()   ' IDによるデバイス登録処理実行
       End If
 
-      If Searches.RegistKey.Length = 7 Then
-        Call Messages.showMessageBox(DataService.getTxt(777), MessageBoxIcon.Asterisk)
+      If Searches.Nonce.Length = 7 Then
+        Call Messages.ShowMessage(DataService.GetLocalizedMessage(777), MessageBoxIcon.Asterisk)
       End If
 
 

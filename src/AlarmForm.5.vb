@@ -37,7 +37,7 @@ Partial Class AlarmForm
             DataGridViewAlarm.Width = CloseButtonTop + width_sa
             ' The base height is stored by SetRegistMode, so the grid grows from the height of
             ' whichever mode was set last.
-            DataGridViewAlarm.Height = Searches.DATA_GRID_VIEW_ALARM_HEIGHT + height_sa
+            DataGridViewAlarm.Height = Searches.ErrorCode + height_sa
 
             LabelAlarmNameSearch.Location = New Point(LabelAlarmNameSearch.Location.X, 597 + height_sa)
             TextBoxAlarmNameSearch.Location = New Point(TextBoxAlarmNameSearch.Location.X, RegistRowTopAlarm + height_sa)
@@ -111,7 +111,7 @@ Partial Class AlarmForm
                 DataGridViewAlarm.Size = New Size(DataGridViewAlarm.Size.Width, PanelHeightAlarm)
                 ' Storing the base height lets the next Resize add height_sa to it. Until then the
                 ' grid keeps the base height.
-                Searches.DATA_GRID_VIEW_ALARM_HEIGHT = PanelHeightAlarm
+                Searches.ErrorCode = PanelHeightAlarm
 
                 'アラーム一覧の列のVisibleをTrueにする
                 DataGridViewAlarm.Columns(5).Visible = True
@@ -152,7 +152,7 @@ Partial Class AlarmForm
 
                 ' Only this branch changes the link text; the other branch leaves whatever text
                 ' was set before.
-                LinkLabelRegistURL.Text = DataService.GetMessageText(3)
+                LinkLabelRegistURL.Text = DataService.GetLocalizedMessage(3)
 
             Else
 
@@ -161,7 +161,7 @@ Partial Class AlarmForm
 
                 'アラーム一覧の位置を変更する
                 DataGridViewAlarm.Size = New Size(DataGridViewAlarm.Size.Width, PanelWidthAlarm)
-                Searches.DATA_GRID_VIEW_ALARM_HEIGHT = PanelWidthAlarm
+                Searches.ErrorCode = PanelWidthAlarm
 
 
                 'アラーム一覧の列のVisibleをFalseにする
@@ -219,14 +219,14 @@ Partial Class AlarmForm
             Dim KeyFile As String
             ' The key file sits in the folder of GB_KeyFilePath and is named ProductName +
             ' "Key.txt". It is rewritten from GB_KEY on every call.
-            KeyFile = System.IO.Path.GetDirectoryName(Searches.GB_KeyFilePath) + System.IO.Path.DirectorySeparatorChar + Application.ProductName + "Key.txt"
+            KeyFile = System.IO.Path.GetDirectoryName(Searches.EnvFilePath) + System.IO.Path.DirectorySeparatorChar + Application.ProductName + "Key.txt"
 
             '新しいテキストファイルを生成する
             System.IO.File.Delete(KeyFile)
             Dim sw As New System.IO.StreamWriter(KeyFile)
 
             '文字列を書き込む
-            sw.Write(Searches.GB_KEY)
+            sw.Write(Searches.Token)
             '閉じる
             sw.Close()
             ' The writer buffers its output, so it must be closed before the decrypt step reads
@@ -234,18 +234,18 @@ Partial Class AlarmForm
             sw.Dispose()
 
             'キーファイルの復号を行う
-            Messages.Read_Encrypt_TextFile(KeyFile, serialDictionary, True)
+            Messages.loadCSV(KeyFile, serialDictionary, True)
 
             ' If either key is missing from the dictionary, this throws and the Catch blanks both
             ' values, which makes VerifyLicense exit early.
-            Options.BootDriveSerialNumberID = serialDictionary("SerialID")
-            Options.BootDriveSerialNumberPS = serialDictionary("SerialPS")
+            Options.SerialId = serialDictionary("SerialID")
+            Options.SerialPs = serialDictionary("SerialPS")
 
         Catch ex As Exception
-            Options.BootDriveSerialNumberID = ""
-            Options.BootDriveSerialNumberPS = ""
+            Options.SerialId = ""
+            Options.SerialPs = ""
 
-            Messages.MsgBox_Warning(DataService.GetMessageText(302), MessageBoxIcon.Exclamation)
+            Messages.ShowMessage(DataService.GetLocalizedMessage(302), MessageBoxIcon.Exclamation)
         End Try
 
     End Sub
@@ -264,7 +264,7 @@ Partial Class AlarmForm
         Try
             ' Any other value, including the empty string LoadSerialKey sets on failure, returns
             ' without calling SetRegistMode, so the controls keep their current state.
-            Select Case Options.BootDriveSerialNumberPS
+            Select Case Options.SerialPs
 
                 Case "18141867"
 
@@ -357,10 +357,10 @@ Partial Class AlarmForm
                 textIndex = spcrIndex + System.Environment.NewLine.Length
             End While
 
-            key_value(0) = Messages.Decrypt(Options.BootDriveSerialNumberID, serialDictionary)
-            key_value(1) = Messages.Decrypt(Options.BootDriveSerialNumberPS, serialDictionary)
+            key_value(0) = Messages.Decrypt(Options.SerialId, serialDictionary)
+            key_value(1) = Messages.Decrypt(Options.SerialPs, serialDictionary)
 
-            If (Options.BootDriveSerialNumberID.Length < 15) Then
+            If (Options.SerialId.Length < 15) Then
                 Exit Sub
             End If
 
@@ -372,7 +372,7 @@ Partial Class AlarmForm
             ' Catch then leaves the mode unchanged.
             Do
 
-                total += CInt(Options.BootDriveSerialNumberID.Substring(index, 2))
+                total += CInt(Options.SerialId.Substring(index, 2))
 
                 index += 2 '2つ飛ばし
             Loop While (index <= 15)
@@ -387,11 +387,11 @@ Partial Class AlarmForm
 
                 ' New Byte(6) holds 7 bytes. The else branch takes random.Next(0, 5), which is 0
                 ' to 4, so it holds 1 to 5 bytes, and a length of 7 occurs only on a match.
-                Searches.GB_RandomString = New Byte(6) {}
+                Searches.Nonce = New Byte(6) {}
             Else
                 SetRegistMode(False)
 
-                Searches.GB_RandomString = New Byte(random.Next(0, 5)) {}
+                Searches.Nonce = New Byte(random.Next(0, 5)) {}
             End If
 
         Catch ex As Exception
@@ -417,8 +417,8 @@ Partial Class AlarmForm
         Try
 
             '文字除去の欄が空の場合
-            If (Searches.GB_UnDisplayTextString_Array.Length = 1 OrElse
-                String.IsNullOrEmpty(Searches.GB_UnDisplayTextString_Array(Searches.GB_UnDisplayTextString_Array.Length - 2))) Then
+            If (Searches.SearchTerms.Length = 1 OrElse
+                String.IsNullOrEmpty(Searches.SearchTerms(Searches.SearchTerms.Length - 2))) Then
 
                 'データグリッドビューをクリアする
                 DataGridViewAlarm.Rows.Clear()
@@ -452,14 +452,14 @@ Partial Class AlarmForm
                 ' narrow the list together.
                 If Searches.GB_MultiWordFilter Then
 
-                    For k = 0 To Searches.GB_UnDisplayTextString_Array.Length - 2
+                    For k = 0 To Searches.SearchTerms.Length - 2
 
                         i = 0
                         '検索文字列を代入する
-                        TextBoxAlarmNameSearch.Text = Searches.GB_UnDisplayTextString_Array(k)
+                        TextBoxAlarmNameSearch.Text = Searches.SearchTerms(k)
 
                         While i < DataGridViewAlarm.Rows.Count()
-                            If Not DataGridViewAlarm.Rows(i).Cells(0).Value.ToString().Contains(Searches.GB_UnDisplayTextString_Array(k)) Then
+                            If Not DataGridViewAlarm.Rows(i).Cells(0).Value.ToString().Contains(Searches.SearchTerms(k)) Then
                                 DataGridViewAlarm.Rows.RemoveAt(i)
                                 ' The next row moves into index i after RemoveAt, so i is stepped
                                 ' back to check it again.
@@ -480,7 +480,7 @@ Partial Class AlarmForm
 
                     '検索文字列をデータグリッドビューから除去するループ
                     While i < DataGridViewAlarm.Rows.Count()
-                        If Not DataGridViewAlarm.Rows(i).Cells(0).Value.ToString().Contains(Searches.GB_UnDisplayTextString_Array(Searches.GB_UnDisplayTextString_Array.Length - 2)) Then
+                        If Not DataGridViewAlarm.Rows(i).Cells(0).Value.ToString().Contains(Searches.SearchTerms(Searches.SearchTerms.Length - 2)) Then
                             DataGridViewAlarm.Rows.RemoveAt(i)
                             i -= 1
                         Else
@@ -664,13 +664,13 @@ Partial Class AlarmForm
         Try
             ' This stores the raw cell text. Cell 5 goes to ANY_1 and cell 6 to ANY_2, and a
             ' failing cell stops the copy with earlier fields already stored.
-            Input.GB_ALARM_NAME_LASTEST = DataGridViewAlarm.Rows(row).Cells(0).Value.ToString()
-            Input.GB_ALARM_DATE_LASTEST = DataGridViewAlarm.Rows(row).Cells(2).Value.ToString()
-            Input.GB_ALARM_CYCLE_LASTEST = DataGridViewAlarm.Rows(row).Cells(3).Value.ToString()
-            Input.GB_ALARM_STATUS_LASTEST = DataGridViewAlarm.Rows(row).Cells(4).Value.ToString()
-            Input.GB_ALARM_ANY_1_LASTEST = DataGridViewAlarm.Rows(row).Cells(5).Value.ToString()
-            Input.GB_ALARM_ANY_2_LASTEST = DataGridViewAlarm.Rows(row).Cells(6).Value.ToString()
-            Input.GB_ALARM_NOTIFY_DATE_LASTEST = DataGridViewAlarm.Rows(row).Cells(7).Value.ToString()
+            Input.Id = DataGridViewAlarm.Rows(row).Cells(0).Value.ToString()
+            Input.Priority = DataGridViewAlarm.Rows(row).Cells(2).Value.ToString()
+            Input.Owner = DataGridViewAlarm.Rows(row).Cells(3).Value.ToString()
+            Input.Status = DataGridViewAlarm.Rows(row).Cells(4).Value.ToString()
+            Input.Category = DataGridViewAlarm.Rows(row).Cells(5).Value.ToString()
+            Input.Remarks = DataGridViewAlarm.Rows(row).Cells(6).Value.ToString()
+            Input.Detail = DataGridViewAlarm.Rows(row).Cells(7).Value.ToString()
         Catch ex As Exception
         End Try
 

@@ -65,7 +65,7 @@ Public Class AlarmForm2
             If unique > 0 Then
 
                 ' The sound plays only when at least one alarm is due.
-                mParent.DataService.PlaySound(mParent.Options.SoundNumber)
+                mParent.DataService.PlaySound(mParent.Options.AlarmSoundId)
 
                 'メッセージリストの個数分設定されたように
                 ReDim mUnique(unique - 1)

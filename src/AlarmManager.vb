@@ -201,7 +201,7 @@ Public Class AlarmManager
         Dim settingsVersion As Integer = 0
 
         Try
-            Dim formatter As SettingsFormatter = Me.ownerForm.Messages.RecordFactory
+            Dim formatter As SettingsFormatter = Me.ownerForm.RecordFactory
 
             ' Keys take the form "TYPE,Name", and ParseSettings matches only the Name part, so a
             ' new key needs a matching Case there. Dictionary.Add throws on a repeated key, which
@@ -272,7 +272,7 @@ Public Class AlarmManager
             ' デフォルト値を設定する
             InitDefaultSettings(settings)
 
-            Dim formatter As SettingsFormatter = Me.ownerForm.Messages.RecordFactory
+            Dim formatter As SettingsFormatter = Me.ownerForm.RecordFactory
             Dim decoded As String
             For Each p As KeyValuePair(Of String, String) In settingsMap
                 Dim key As String = p.Key ' イテレータ回るたびに新しく宣言する
@@ -1467,6 +1467,7 @@ Public Class AlarmManager
         Public OutputCsvFilePath As String
         Public SerialId As String
         Public SerialPs As String
+        Public FilterLoadInProc As Boolean
     End Structure
 
     Friend Structure AppState
@@ -1485,6 +1486,15 @@ Public Class AlarmManager
         Public EnvFilePath As String
         Public IsMultiLine As Boolean
         Public IsTwoColumn As Boolean
+        Public IsRumblingSearch As Boolean
+        Public IsShowingHistory As Boolean
+        Public IsWaitFormActive As Boolean
+        Public NoAlarmListUpdate As Boolean
+        Public IsDeleting As Boolean
+        Public IsCombinedSearch As Boolean
+        Public GB_MultiWordFilter As Boolean
+        Public FilterReloadEnable As Boolean
+        Public FilterCommitFailure As Boolean
     End Structure
 
     ''' <summary>
