@@ -216,6 +216,8 @@ Partial Public Class AlarmForm
 
     Protected Overrides Sub OnLoad(ByVal e As System.EventArgs)
         MyBase.OnLoad(e)
+        ' Load closes the form when started with an argument; a closed form has no menu to edit.
+        If Me.IsDisposed Then Return
 
         Const MF_BYPOSITION As Integer = &H400 '位置で指定
         Const MF_REMOVE As Integer = &H1000
