@@ -355,6 +355,7 @@ Partial Public Class AlarmForm
       UpdateCounts()
 
       Me.TabControlSetting.Enabled = True
+      Me.ButtonAlarmAdd.Enabled = True
       Me.DataGridViewAlarm.Enabled = True
       Me.ButtonStartUpBoot.Enabled = True
       Me.ButtonDoneDelete.Enabled = True
@@ -395,6 +396,7 @@ Partial Public Class AlarmForm
       UpdateCounts()
 
       Me.TabControlSetting.Enabled = True
+      Me.ButtonAlarmAdd.Enabled = True
       Me.DataGridViewAlarm.Enabled = True
       Me.ButtonStartUpBoot.Enabled = True
       Me.ButtonDoneDelete.Enabled = True
@@ -435,6 +437,7 @@ Partial Public Class AlarmForm
       UpdateCounts()
 
       Me.TabControlSetting.Enabled = True
+      Me.ButtonAlarmAdd.Enabled = True
       Me.DataGridViewAlarm.Enabled = True
       Me.ButtonStartUpBoot.Enabled = True
       Me.ButtonDoneDelete.Enabled = True
