@@ -538,7 +538,7 @@ Public Class AlarmCsvExportForm
             End If
             ' The box starts as the saved folder plus the executable name, today's date as
             ' yyyyMMdd, and .csv. For example, folder + Alarm + 8 digits + .csv.
-            TextBoxOutPutCSVFilePath.Text = ownerForm.Messages.AppendPathSeparator(ownerForm.Options.OutputCsvFilePath) &
+            TextBoxOutPutCSVFilePath.Text = ownerForm.Messages.AppendPathSeparator(System.IO.Path.GetDirectoryName(ownerForm.Options.OutputCsvFilePath)) &
                                                 System.IO.Path.GetFileNameWithoutExtension(System.Windows.Forms.Application.ExecutablePath) &
                                                 Now.ToString("yyyyMMdd") & ".csv"
 
@@ -612,8 +612,8 @@ Public Class AlarmCsvExportForm
                 ownerForm.Options.OutputCsvLastColumn = False
             End If
             If String.IsNullOrEmpty(TextBoxOutPutCSVFilePath.Text) = False Then
-                ' The whole box text, file name included, is stored as OutputCsvFilePath and read
-                ' back at 787 as the folder.
+                ' The whole box text, file name included, is stored as OutputCsvFilePath.
+                ' GetSettingFile shows its folder again, with a new file name.
                 ownerForm.Options.OutputCsvFilePath = TextBoxOutPutCSVFilePath.Text
             End If
 
