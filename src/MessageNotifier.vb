@@ -8,7 +8,7 @@ Imports System.Text
 Friend Class MessageNotifier
 
     ''' <summary>
-    ''' 自身を作成したフォーム
+    ''' 自身を作成したフォーム（メッセージボックスの親）
     ''' </summary>
     Private ownerForm As AlarmForm
 
@@ -24,7 +24,7 @@ Friend Class MessageNotifier
     ''' <param name="buttons">ボタン</param>
     ''' <returns>押されたボタン</returns>
     Friend Function ShowMessage(text As String, icon As MessageBoxIcon, Optional buttons As MessageBoxButtons = MessageBoxButtons.OK) As DialogResult
-        Return MessageBox.Show(text, Application.ProductName, buttons, icon)
+        Return MessageBox.Show(ownerForm, text, Application.ProductName, buttons, icon)
     End Function
 
     ''' <summary>
