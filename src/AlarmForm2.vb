@@ -236,6 +236,8 @@ Public Class AlarmForm2
 
                 'タイトルを更新する。 
                 mUnique(mId) = GetAlarmName()
+                mAlarm(mId).Category = mParent.RemoveLineBreaks(TextBoxAlarmPriority.Text)
+                mAlarm(mId).Remarks = mParent.RemoveLineBreaks(TextBoxAlarmAny1.Text)
                 ' ShowAlarm matches this exact text, so the cycle literals in both places must
                 ' stay the same.
                 mAlarm(mId).Owner = "一回限り"
@@ -259,6 +261,8 @@ Public Class AlarmForm2
 
                 'タイトルを更新する。
                 mUnique(mId) = GetAlarmName()
+                mAlarm(mId).Category = mParent.RemoveLineBreaks(TextBoxAlarmPriority.Text)
+                mAlarm(mId).Remarks = mParent.RemoveLineBreaks(TextBoxAlarmAny1.Text)
                 mAlarm(mId).Owner = "毎日"
 
                 '画面表示を更新する
@@ -279,6 +283,8 @@ Public Class AlarmForm2
 
                 'タイトルを更新する。
                 mUnique(mId) = GetAlarmName()
+                mAlarm(mId).Category = mParent.RemoveLineBreaks(TextBoxAlarmPriority.Text)
+                mAlarm(mId).Remarks = mParent.RemoveLineBreaks(TextBoxAlarmAny1.Text)
                 mAlarm(mId).Owner = "毎週"
 
                 '画面表示を更新する
@@ -300,6 +306,8 @@ Public Class AlarmForm2
 
                 'タイトルを更新する。
                 mUnique(mId) = GetAlarmName()
+                mAlarm(mId).Category = mParent.RemoveLineBreaks(TextBoxAlarmPriority.Text)
+                mAlarm(mId).Remarks = mParent.RemoveLineBreaks(TextBoxAlarmAny1.Text)
                 mAlarm(mId).Owner = "毎月"
 
                 '画面表示を更新する
@@ -321,6 +329,8 @@ Public Class AlarmForm2
 
                 'タイトルを更新する。
                 mUnique(mId) = GetAlarmName()
+                mAlarm(mId).Category = mParent.RemoveLineBreaks(TextBoxAlarmPriority.Text)
+                mAlarm(mId).Remarks = mParent.RemoveLineBreaks(TextBoxAlarmAny1.Text)
                 mAlarm(mId).Owner = "毎年"
 
                 '画面表示を更新する
@@ -360,6 +370,8 @@ Public Class AlarmForm2
 
                 'ステータスを変更する。
                 mUnique(mId) = GetAlarmName()
+                mAlarm(mId).Category = mParent.RemoveLineBreaks(TextBoxAlarmPriority.Text)
+                mAlarm(mId).Remarks = mParent.RemoveLineBreaks(TextBoxAlarmAny1.Text)
                 mAlarm(mId).Status = "未完了"
 
                 '画面表示を更新する
@@ -381,6 +393,8 @@ Public Class AlarmForm2
 
                 'ステータスを変更する。
                 mUnique(mId) = GetAlarmName()
+                mAlarm(mId).Category = mParent.RemoveLineBreaks(TextBoxAlarmPriority.Text)
+                mAlarm(mId).Remarks = mParent.RemoveLineBreaks(TextBoxAlarmAny1.Text)
                 mAlarm(mId).Status = "完了"
                 With mAlarm(mId)
                     ' Marking an alarm done stamps Detail with today's short date.
@@ -406,6 +420,8 @@ Public Class AlarmForm2
 
                 'ステータスを変更する。
                 mUnique(mId) = GetAlarmName()
+                mAlarm(mId).Category = mParent.RemoveLineBreaks(TextBoxAlarmPriority.Text)
+                mAlarm(mId).Remarks = mParent.RemoveLineBreaks(TextBoxAlarmAny1.Text)
                 mAlarm(mId).Status = "無効"
 
                 '画面表示を更新する
