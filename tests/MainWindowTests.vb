@@ -202,9 +202,11 @@ Public Class MainWindowTests
 
     <Fact>
     Sub TheReminderPagesThroughDueAlarmsAndCloseWritesTheEditsBackAndSaves()
+        ' Registered mode shows the priority and person fields in the reminder as well.
         Using run As New Session()
             Dim form As AlarmForm = run.Start()
-            run.AddAlarm("due 1", Date.Today.AddDays(-2))
+            Session.Invoke(form, "SetRegistMode", True)
+            run.AddAlarm("due 1", Date.Today.AddDays(-2), priority:="1")
             run.AddAlarm("not due", Date.Today.AddDays(3))
             run.AddAlarm("due 2", Date.Today)
             Dim pages As New List(Of String)
@@ -216,6 +218,9 @@ Public Class MainWindowTests
                                             dialog.ButtonPreview.PerformClick()
                                             pages.Add(dialog.LabelPage.Text)
                                             dialog.TextBoxAlarmName.Text = "renamed"
+                                            dialog.DateTimePickerAlarm.Value = Date.Today.AddDays(-3)
+                                            dialog.TextBoxAlarmPriority.Text = "9"
+                                            dialog.TextBoxAlarmAny1.Text = "Kato"
                                             Session.Choose(dialog.GroupBoxAlarmCycle, "毎日")
                                             Session.Choose(dialog.GroupBoxAlarmStatus, "完了")
                                             dialog.ButtonClose.PerformClick()
@@ -224,7 +229,7 @@ Public Class MainWindowTests
             form.ButtonStartUpBoot.PerformClick()
 
             Assert.Equal({"1 / 2 due 2", "2 / 2 due 1", "2 / 2"}, pages)
-            Dim expected As String() = {"renamed", Date.Today.AddDays(1).ToShortDateString(), Date.Today.AddDays(-2).ToShortDateString(), "毎日", "未完了", "", "", Today}
+            Dim expected As String() = {"renamed", Date.Today.AddDays(1).ToShortDateString(), Date.Today.AddDays(-3).ToShortDateString(), "毎日", "未完了", "9", "Kato", Today}
             Assert.Equal(expected, Session.Rows(form.AlarmGrid)(2))
             Assert.Equal(expected, Session.Rows(form.DataGridViewAlarm)(2))
             form = run.Restart()

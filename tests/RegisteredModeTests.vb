@@ -69,7 +69,7 @@ Public Class RegisteredModeTests
     End Sub
 
     <Fact>
-    Sub TheListFilterShowsOnlyOpenAlarmsAndTurningItOffRestoresTheListAndReplaysTheSearch()
+    Sub TheListFilterShowsOnlyOpenAlarmsTurningItOffRestoresTheListAndReplaysTheSearchAndItIsKept()
         Using run As New Session()
             Dim form As AlarmForm = StartRegistered(run)
             run.AddAlarm("open 1", Date.Today.AddDays(1))
@@ -86,6 +86,11 @@ Public Class RegisteredModeTests
             Assert.False(form.Options.FilterEnable)
             Assert.Equal({"open 2", "closed 2"}, Session.Names(form.DataGridViewAlarm))
             Assert.Equal({"2", Nothing}, form.Searches.SearchTerms)
+
+            Session.Invoke(form.CheckBoxListFilterEnable, "OnClick", EventArgs.Empty)
+            form = run.Restart()
+            Assert.True(form.CheckBoxListFilterEnable.Checked)
+            Assert.Equal({"open 2", "open 1"}, Session.Names(form.DataGridViewAlarm))
         End Using
     End Sub
 
