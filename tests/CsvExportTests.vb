@@ -8,12 +8,6 @@ Public Class CsvExportTests
     Private Shared ReadOnly Today As String = Date.Today.ToShortDateString()
     Private Shared ReadOnly DefaultFileName As String = Path.GetFileNameWithoutExtension(Application.ExecutablePath) & Now.ToString("yyyyMMdd") & ".csv"
 
-    Private Shared Function StartRegistered(run As Session) As AlarmForm
-        Dim form As AlarmForm = run.Start()
-        Session.Invoke(form, "SetRegistMode", True)
-        Return form
-    End Function
-
     ''' <summary>Opens the dialog, lets the test choose, runs the export to a new file, closes it with
     ''' キャンセル and gives the file's text.</summary>
     Private Shared Function Export(run As Session, choose As Action(Of AlarmCsvExportForm)) As String
@@ -32,7 +26,7 @@ Public Class CsvExportTests
     <Fact>
     Sub TheDialogWritesTheChosenAlarmsReportsTheCountAsksBeforeOverwritingAndKeepsTheChoices()
         Using run As New Session()
-            Dim form As AlarmForm = StartRegistered(run)
+            Dim form As AlarmForm = run.StartRegistered()
             run.AddAlarm("open", Date.Today.AddDays(1), priority:="1", person:="Abe")
             run.AddAlarm("done", Date.Today, status:="完了")
             run.AddAlarm("off", Date.Today, status:="無効")
@@ -85,7 +79,7 @@ Public Class CsvExportTests
     <Fact>
     Sub CommaRowsQuoteTheTextDoubleQuotesInNamesAndConvertTheirLineBreaksWhenAsked()
         Using run As New Session()
-            StartRegistered(run)
+            run.StartRegistered()
             run.AddAlarm("say ""hi""" & vbCrLf & "a" & vbTab & "b", Date.Today, priority:="2", person:="Ito")
             Dim header As String = """アラーム名"",""アラーム日付"",""設定日付"",""繰り返し"",""ステータス"",""優先度"",""" & run.Form.Options.ColumnAny1Name & """,""完了日付""" & vbCrLf
             Dim converted As String = Export(run, Sub(dialog) dialog.CheckBoxOutPutCSVTargetEnable.Checked = True)
@@ -98,7 +92,7 @@ Public Class CsvExportTests
     <Fact>
     Sub TheNameCanGoLastWithTabsAndQuotedDatesUnderThePersonColumnsName()
         Using run As New Session()
-            Dim form As AlarmForm = StartRegistered(run)
+            Dim form As AlarmForm = run.StartRegistered()
             run.AddAlarm("done", Date.Today.AddDays(-1), status:="完了", person:="Abe")
             form.TabControlSetting.SelectedTab = form.TabPageSystem
             form.TextBoxColumnAny1.Text = "Owner"
@@ -116,7 +110,7 @@ Public Class CsvExportTests
     <Fact>
     Sub TheStatusChoicesAndTheSetDateLimitPickTheRows()
         Using run As New Session()
-            StartRegistered(run)
+            run.StartRegistered()
             run.AddAlarm("open early", Date.Today.AddDays(-5))
             run.AddAlarm("open late", Date.Today.AddDays(5))
             run.AddAlarm("done early", Date.Today.AddDays(-5), status:="完了")

@@ -204,8 +204,7 @@ Public Class MainWindowTests
     Sub TheReminderPagesThroughDueAlarmsAndCloseWritesTheEditsBackAndSaves()
         ' Registered mode shows the priority and person fields in the reminder as well.
         Using run As New Session()
-            Dim form As AlarmForm = run.Start()
-            Session.Invoke(form, "SetRegistMode", True)
+            Dim form As AlarmForm = run.StartRegistered()
             run.AddAlarm("due 1", Date.Today.AddDays(-2), priority:="1")
             run.AddAlarm("not due", Date.Today.AddDays(3))
             run.AddAlarm("due 2", Date.Today)

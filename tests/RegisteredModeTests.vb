@@ -1,16 +1,9 @@
 Imports System.IO
 
 ''' <summary>
-''' The jobs shown only in registered mode. Each test starts behind the licence check and then
-''' shows the registered controls with SetRegistMode(True), as a matching licence would.
+''' The jobs shown only in registered mode (Session.StartRegistered).
 ''' </summary>
 Public Class RegisteredModeTests
-
-    Private Shared Function StartRegistered(run As Session) As AlarmForm
-        Dim form As AlarmForm = run.Start()
-        Session.Invoke(form, "SetRegistMode", True)
-        Return form
-    End Function
 
     Private Shared Sub Search(form As AlarmForm, text As String)
         form.TextBoxAlarmNameSearch.Text = text
@@ -20,7 +13,7 @@ Public Class RegisteredModeTests
     <Fact>
     Sub SearchNestsTermsKeepsTheHistoryShowsItWithF2AndResetShowsTheFullList()
         Using run As New Session()
-            Dim form As AlarmForm = StartRegistered(run)
+            Dim form As AlarmForm = run.StartRegistered()
             run.AddAlarm("red pump", Date.Today.AddDays(1))
             run.AddAlarm("red valve", Date.Today.AddDays(1))
             run.AddAlarm("blue pump", Date.Today.AddDays(1))
@@ -38,9 +31,9 @@ Public Class RegisteredModeTests
             Session.Press(form.TextBoxAlarmNameSearch, Keys.Escape)
             Assert.Equal("", form.TextBoxAlarmNameSearch.Text)
 
-            form = run.Restart()
+            run.Form.ButtonClose.PerformClick()
+            form = run.StartRegistered()
             Assert.Equal({"pump", "red", Nothing}, form.Searches.SearchTerms)
-            Session.Invoke(form, "SetRegistMode", True)
             form.ButtonAlarmNameSearchReset.PerformClick()
             Assert.Equal({"blue pump", "red valve", "red pump"}, Session.Names(form.DataGridViewAlarm))
             Assert.Equal({""}, form.Searches.SearchTerms)
@@ -57,7 +50,7 @@ Public Class RegisteredModeTests
     <Fact>
     Sub RingingSearchShowsOnlyTheDueAlarms()
         Using run As New Session()
-            Dim form As AlarmForm = StartRegistered(run)
+            Dim form As AlarmForm = run.StartRegistered()
             run.AddAlarm("due", Date.Today)
             run.AddAlarm("later", Date.Today.AddDays(3))
             run.AddAlarm("disabled", Date.Today, status:="無効")
@@ -71,7 +64,7 @@ Public Class RegisteredModeTests
     <Fact>
     Sub TheListFilterShowsOnlyOpenAlarmsTurningItOffRestoresTheListAndReplaysTheSearchAndItIsKept()
         Using run As New Session()
-            Dim form As AlarmForm = StartRegistered(run)
+            Dim form As AlarmForm = run.StartRegistered()
             run.AddAlarm("open 1", Date.Today.AddDays(1))
             run.AddAlarm("closed 2", Date.Today.AddDays(1), status:="無効")
             run.AddAlarm("open 2", Date.Today.AddDays(1))
@@ -97,7 +90,7 @@ Public Class RegisteredModeTests
     <Fact>
     Sub BulkDeletesRemoveAStatusOnlyWhenTheQuestionIsAnsweredYes()
         Using run As New Session()
-            Dim form As AlarmForm = StartRegistered(run)
+            Dim form As AlarmForm = run.StartRegistered()
             run.AddAlarm("open", Date.Today)
             run.AddAlarm("done", Date.Today, status:="完了")
             run.AddAlarm("off", Date.Today, status:="無効")
@@ -121,7 +114,7 @@ Public Class RegisteredModeTests
     <Fact>
     Sub ThePersonColumnNameIsSavedAndUsedAsTheColumnCaption()
         Using run As New Session()
-            Dim form As AlarmForm = StartRegistered(run)
+            Dim form As AlarmForm = run.StartRegistered()
             form.TabControlSetting.SelectedTab = form.TabPageSystem
             form.TextBoxColumnAny1.Text = "Owner"
             Assert.Equal("Owner", form.Options.ColumnAny1Name)
@@ -135,7 +128,7 @@ Public Class RegisteredModeTests
     <Fact>
     Sub TheMultiUserChoiceIsSaved()
         Using run As New Session()
-            Dim form As AlarmForm = StartRegistered(run)
+            Dim form As AlarmForm = run.StartRegistered()
             form.TabControlSetting.SelectedTab = form.TabPageSystem
             form.CheckBoxMultiProc.Checked = True
             Assert.True(form.Options.MultiProcFlag)

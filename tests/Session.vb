@@ -60,6 +60,15 @@ Friend Class Session
         Return Form
     End Function
 
+    ''' <summary>
+    ''' Starts the main window behind the licence check, then shows the registered controls with
+    ''' SetRegistMode(True), as a matching licence would.
+    ''' </summary>
+    Friend Function StartRegistered() As AlarmForm
+        Invoke(Start(), "SetRegistMode", True)
+        Return Form
+    End Function
+
     ''' <summary>Closes with 閉じる and starts again.</summary>
     Friend Function Restart() As AlarmForm
         DisposeDialogs()
