@@ -22,7 +22,7 @@ Partial Public Class AlarmForm
       ' selected one act.
       If RadioButtonSoundNone.Checked Then
         Options.AlarmSoundId = 0
-        ' In test mode the setting changes but no sound plays or stops.
+        ' While the form loads (IsEnabled) the setting changes but no sound plays or stops.
         If Not Searches.IsEnabled Then
           ' サウンドを停止する
           My.Computer.Audio.Stop()
