@@ -40,9 +40,9 @@ Public Class AlarmForm2
             'ツールチップ設定
             SetToolTips()
 
-            ' The priority and person fields are shown and editable only when the owner's own
-            ' priority box is enabled.
-            If mParent.TextBoxAlarmPriority.Enabled Then
+            ' The priority and person fields are shown and editable only when the owner's
+            ' priority column is shown, which SetRegistMode sets and the modal loop leaves alone.
+            If mParent.DataGridViewAlarm.Columns(5).Visible Then
                 LabelAlarmPriority.Visible = True
                 TextBoxAlarmPriority.Visible = True
                 TextBoxAlarmPriority.Enabled = True
@@ -512,9 +512,11 @@ Public Class AlarmForm2
         Try
             ' Shown one-based, for example "2 / 5" for mId 1 of five alarms.
             LabelPage.Text = CStr(id + 1) & " / " & CStr(mAlarm.Count)
-            ' The name is set before the radio buttons, because checking a radio fires its
-            ' handler, which reads the name back from the text box.
+            ' The name, priority and person are set before the radio buttons, because checking a
+            ' radio fires its handler, which reads them back from the text boxes.
             TextBoxAlarmName.Text = unique(id)
+            TextBoxAlarmPriority.Text = alarm(id).Category
+            TextBoxAlarmAny1.Text = alarm(id).Remarks
 
             'ステータス
             Select Case alarm(id).Status
@@ -546,8 +548,6 @@ Public Class AlarmForm2
             ' remaining fields and paging buttons keep the previous page's values.
             DateTimePickerAlarm.Value = DateTime.Parse(alarm(id).Priority)
             TextBoxAlarmDate.Text = alarm(id).Date
-            TextBoxAlarmPriority.Text = alarm(id).Category
-            TextBoxAlarmAny1.Text = alarm(id).Remarks
 
             '前へ・次へボタンの有効無効
             If mId > 0 Then

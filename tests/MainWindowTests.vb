@@ -205,14 +205,16 @@ Public Class MainWindowTests
         ' Registered mode shows the priority and person fields in the reminder as well.
         Using run As New Session()
             Dim form As AlarmForm = run.StartRegistered()
-            run.AddAlarm("due 1", Date.Today.AddDays(-2), priority:="1")
+            run.AddAlarm("due 1", Date.Today.AddDays(-2), "毎週", priority:="1", person:="Ken")
             run.AddAlarm("not due", Date.Today.AddDays(3))
-            run.AddAlarm("due 2", Date.Today)
+            run.AddAlarm("due 2", Date.Today, person:="Aiko")
             Dim pages As New List(Of String)
+            Dim boxesShown As Boolean = False
             run.OnDialog(Of AlarmForm2)(Sub(dialog)
-                                            pages.Add(dialog.LabelPage.Text & " " & dialog.TextBoxAlarmName.Text)
+                                            boxesShown = dialog.TextBoxAlarmPriority.Visible AndAlso dialog.TextBoxAlarmAny1.Visible
+                                            pages.Add(dialog.LabelPage.Text & " " & dialog.TextBoxAlarmName.Text & " " & dialog.TextBoxAlarmAny1.Text)
                                             dialog.ButtonNext.PerformClick()
-                                            pages.Add(dialog.LabelPage.Text & " " & dialog.TextBoxAlarmName.Text)
+                                            pages.Add(dialog.LabelPage.Text & " " & dialog.TextBoxAlarmName.Text & " " & dialog.TextBoxAlarmAny1.Text)
                                             dialog.TextBoxAlarmName.Text = "due 2"
                                             dialog.ButtonPreview.PerformClick()
                                             pages.Add(dialog.LabelPage.Text)
@@ -227,7 +229,9 @@ Public Class MainWindowTests
             form.TabControlSetting.SelectedTab = form.TabPageSystem
             form.ButtonStartUpBoot.PerformClick()
 
-            Assert.Equal({"1 / 2 due 2", "2 / 2 due 1", "2 / 2"}, pages)
+            Assert.True(boxesShown)
+            Assert.Equal({"1 / 2 due 2 Aiko", "2 / 2 due 1 Ken", "2 / 2"}, pages)
+            Assert.Equal({"due 2", "", "Aiko"}, Session.Rows(form.AlarmGrid)(0).Where(Function(cell, index) index = 0 OrElse index = 5 OrElse index = 6))
             Dim expected As String() = {"renamed", Date.Today.AddDays(1).ToShortDateString(), Date.Today.AddDays(-3).ToShortDateString(), "毎日", "未完了", "9", "Kato", Today}
             Assert.Equal(expected, Session.Rows(form.AlarmGrid)(2))
             Assert.Equal(expected, Session.Rows(form.DataGridViewAlarm)(2))
