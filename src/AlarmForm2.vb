@@ -178,16 +178,16 @@ Public Class AlarmForm2
                     End If
                 End If
 
+                ' Only a close that goes through leaves one default element in each array; the
+                ' early returns keep the alarms for another try.
+                ReDim mAlarm(0)
+                ReDim mUnique(0)
+
                 '終了
                 Close()
             Catch ex As Exception
             End Try
         Finally
-            ' Runs on every exit, including the early returns, and leaves one default element in
-            ' each array, not Nothing.
-            ReDim mAlarm(0)
-            ReDim mUnique(0)
-
             mParent.Searches.IsBusy = False
         End Try
     End Sub
@@ -637,6 +637,11 @@ Public Class AlarmForm2
                 If Not IsNothing(unique(i)) Then
                     If String.Equals(unique(i), name) Then result = True
                 End If
+            Next
+            ' The alarms that are not due are checked in the owner's full list; a row that holds a
+            ' due alarm's loaded name is one of this dialog's own and was checked above.
+            For Each row As DataGridViewRow In mParent.AlarmGrid.Rows
+                If Object.Equals(row.Cells(0).Value, name) AndAlso Not mAlarm.Any(Function(alarm) Object.Equals(alarm.Id, name)) Then result = True
             Next
         Catch ex As Exception
         End Try
