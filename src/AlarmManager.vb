@@ -627,7 +627,8 @@ Public Class AlarmManager
                     End If
 
                 ' Completed alarms are only examined when the set date is strictly before today,
-                ' so one set today is not due here.
+                ' so one set today is not due here. A recurring one is due again once a whole cycle
+                ' has passed since that date.
                 Case 2
                     '完了
                     '１サイクルとは則ち繰り返しであり、繰り返し一日であれば翌日でよろし
@@ -640,19 +641,19 @@ Public Class AlarmManager
 
                         Select Case GetRecurrenceCode(frequency)
                             Case 2
-                                If nextDate - Now.Date <= New TimeSpan(-1, 0, 0, 0) Then
+                                If baseDate - Now.Date <= New TimeSpan(-1, 0, 0, 0) Then
                                     IsAlarmDue = True
                                 End If
                             Case 3
-                                If nextDate - Now.Date <= New TimeSpan(-7, 0, 0, 0) Then
+                                If baseDate - Now.Date <= New TimeSpan(-7, 0, 0, 0) Then
                                     IsAlarmDue = True
                                 End If
                             Case 4
-                                If nextDate <= Now.Date.AddMonths(-1) Then
+                                If baseDate <= Now.Date.AddMonths(-1) Then
                                     IsAlarmDue = True
                                 End If
                             Case 5
-                                If nextDate <= Now.Date.AddYears(-1) Then
+                                If baseDate <= Now.Date.AddYears(-1) Then
                                     IsAlarmDue = True
                                 End If
                         End Select
