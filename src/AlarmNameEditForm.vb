@@ -13,8 +13,8 @@ Public Class AlarmNameEditForm
         ' Counts any text set before the form is shown, replacing the designer's placeholder
         ' count.
         Try
-            '変数の初期化
-            IsCancelled = False
+            ' A close by any way but OK counts as a cancel; OK clears the flag.
+            IsCancelled = True
 
             '文字数を表示する
             LabelAlarmNameLength.Text = TextBoxAlarmName.Text.Length & " 文字"
