@@ -65,10 +65,10 @@ Public Class AlarmCsvExportForm
             saveDialog.Title = "CSVファイルの保存"    'ダイアログタイトル
 
             'デフォルトディレクトリ設定
-            If System.IO.Directory.Exists(TextBoxOutPutCSVFilePath.Text) = True Then
-                ' The folder path is passed through AppendPathSeparator before being used as the
-                ' start folder.
-                saveDialog.InitialDirectory = ownerForm.Messages.AppendPathSeparator(TextBoxOutPutCSVFilePath.Text)
+            If System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(TextBoxOutPutCSVFilePath.Text)) = True Then
+                ' The box holds a file path; its folder is passed through AppendPathSeparator
+                ' before being used as the start folder.
+                saveDialog.InitialDirectory = ownerForm.Messages.AppendPathSeparator(System.IO.Path.GetDirectoryName(TextBoxOutPutCSVFilePath.Text))
             Else
                 '設定ディレクトリが取得できない場合は、マイドキュメント
                 saveDialog.InitialDirectory = System.Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)

@@ -145,7 +145,8 @@ Partial Public Class AlarmForm
       If CheckBoxListFilterEnable.Checked Then
         CheckBoxListFilterEnable.Checked = False
       End If
-      Options.FilterEnable = True
+      ' The click is undone: the box shows the filter as it stays.
+      CheckBoxListFilterEnable.Checked = Options.FilterEnable
       ' 実行中のため処理中断
       Call Messages.ShowMessage(DataService.GetLocalizedMessage(209), MessageBoxIcon.Error)
       Exit Sub

@@ -455,6 +455,8 @@ Partial Class AlarmForm
                     For k = 0 To Searches.SearchTerms.Length - 2
 
                         i = 0
+                        ' Each word is found again, since a later word may remove the row.
+                        current_row = -1
                         '検索文字列を代入する
                         TextBoxAlarmNameSearch.Text = Searches.SearchTerms(k)
 

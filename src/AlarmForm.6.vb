@@ -405,7 +405,6 @@ Partial Public Class AlarmForm
                 File.Delete(strFilePath)
             End If
 
-            Dim writer As StreamWriter
             For rows As Integer = 0 To Me.AlarmGrid.RowCount - 1
                 For cols As Integer = 0 To Me.AlarmGrid.ColumnCount - 1
                     '最後の列の後は改行を出力する
@@ -427,12 +426,11 @@ Partial Public Class AlarmForm
                     Directory.CreateDirectory(Path.GetDirectoryName(strFilePath))
                 End If
 
-                writer = New StreamWriter(strFilePath, False, System.Text.Encoding.UTF8)
                 ' The whole text passes through EncodeText and is then written as UTF-8, replacing
-                ' any earlier file.
-                writer.Write(Messages.EncodeText(strText))
-                writer.Close()
-                writer.Dispose()
+                ' any earlier file. Using closes the file when the write throws too.
+                Using writer As New StreamWriter(strFilePath, False, System.Text.Encoding.UTF8)
+                    writer.Write(Messages.EncodeText(strText))
+                End Using
             End If
             bRtn = True
         Catch ex As Exception
