@@ -49,15 +49,16 @@ Public Class AlarmManagerTests
     End Sub
 
     <Fact>
-    Sub OnlyOpenAlarmsFromTheirSetDateOnAreDue()
+    Sub OpenAlarmsFromTheirSetDateOnAndCompletedRecurringOnesACycleLaterAreDue()
         Using run As New Session()
             Dim service As AlarmManager = run.Start().DataService
             Assert.True(service.IsAlarmDue(Day(0), "一回限り", "未完了"))
             Assert.True(service.IsAlarmDue(Day(-1), "毎週", "未完了"))
             Assert.False(service.IsAlarmDue(Day(1), "一回限り", "未完了"))
             For Each cycle As String In {"毎日", "毎週", "毎月", "毎年"}
-                Assert.False(service.IsAlarmDue(Day(-40), cycle, "完了"))
+                Assert.True(service.IsAlarmDue(Day(-400), cycle, "完了"))
             Next
+            Assert.False(service.IsAlarmDue(Day(-6), "毎週", "完了"))
             Assert.False(service.IsAlarmDue(Day(0), "一回限り", "完了"))
             Assert.False(service.IsAlarmDue(Day(-1), "一回限り", "無効"))
             Assert.False(service.IsAlarmDue(Day(-1), "一回限り", "unknown"))

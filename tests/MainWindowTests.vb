@@ -182,6 +182,14 @@ Public Class MainWindowTests
                                                End Sub)
             form.ButtonAlarmNameEdit.PerformClick()
             Assert.Equal("line 1" & vbCrLf & "line 2", form.TextBoxAlarmName.Text)
+
+            ' Closed by the window manager and not by OK: the name is kept too.
+            run.OnDialog(Of AlarmNameEditForm)(Sub(dialog)
+                                                   dialog.TextBoxAlarmName.Text = "other"
+                                                   dialog.Close()
+                                               End Sub)
+            form.ButtonAlarmNameEdit.PerformClick()
+            Assert.Equal("line 1" & vbCrLf & "line 2", form.TextBoxAlarmName.Text)
         End Using
     End Sub
 
@@ -213,6 +221,10 @@ Public Class MainWindowTests
             run.OnDialog(Of AlarmForm2)(Sub(dialog)
                                             boxesShown = dialog.TextBoxAlarmPriority.Visible AndAlso dialog.TextBoxAlarmAny1.Visible
                                             pages.Add(dialog.LabelPage.Text & " " & dialog.TextBoxAlarmName.Text & " " & dialog.TextBoxAlarmAny1.Text)
+                                            ' The name of an alarm that is not due keeps the dialog open with every alarm.
+                                            dialog.TextBoxAlarmName.Text = "not due"
+                                            dialog.ButtonClose.PerformClick()
+                                            dialog.TextBoxAlarmName.Text = "due 2"
                                             dialog.ButtonNext.PerformClick()
                                             pages.Add(dialog.LabelPage.Text & " " & dialog.TextBoxAlarmName.Text & " " & dialog.TextBoxAlarmAny1.Text)
                                             dialog.TextBoxAlarmName.Text = "due 2"
