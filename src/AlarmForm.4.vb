@@ -142,9 +142,6 @@ Partial Public Class AlarmForm
   ' チェックボックス：リストフィルター行をクリック時の処理
   Private Sub ApplyAlarmFilter(sender As Object, e As EventArgs) Handles CheckBoxListFilterEnable.Click
     If Searches.IsModified = True Then
-      If CheckBoxListFilterEnable.Checked Then
-        CheckBoxListFilterEnable.Checked = False
-      End If
       ' The click is undone: the box shows the filter as it stays.
       CheckBoxListFilterEnable.Checked = Options.FilterEnable
       ' 実行中のため処理中断

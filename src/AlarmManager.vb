@@ -607,10 +607,8 @@ Public Class AlarmManager
         Try
             ' 初期値であってよい
             IsAlarmDue = False
-            Dim nextPair As DateStatusPair
             ' An unparsable date makes Date.Parse throw, and the catch returns False.
             Dim baseDate As Date = Date.Parse(alarmDate)
-            Dim nextDate As Date = Date.Parse(alarmDate)
 
             ' Disabled and unrecognised statuses both give code 3. They match no case and stay
             ' False.
@@ -636,9 +634,6 @@ Public Class AlarmManager
                     '繰り返し一ヶ月であれば変動した翌月が繰り返しである
                     '繰り返し一年であれば変動した翌年が繰り返しである
                     If baseDate - Now.Date < New TimeSpan(0, 0, 0, 0) Then
-                        nextPair = ComputeNextAlarmDate(alarmDate, frequency, status)
-                        nextDate = Date.Parse(nextPair.Date)
-
                         Select Case GetRecurrenceCode(frequency)
                             Case 2
                                 If baseDate - Now.Date <= New TimeSpan(-1, 0, 0, 0) Then
