@@ -26,7 +26,7 @@ Public Class AlarmCsvExportForm
             '自身を呼び出したフォーム
             ownerForm = Me.Owner
             'ウィンドウアイコン作成
-            Me.Icon = AppResources.MagOperationAlarm
+            Me.Icon = My.Resources.MagOperationAlarm
             'ウィンドウタイトル作成
             Me.Text = ownerForm.Text
             '各コントロールに対するツールチップ表示をセットアップ

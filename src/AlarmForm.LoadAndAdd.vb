@@ -33,7 +33,7 @@ Partial Public Class AlarmForm
             DataService.SecondCallback = New RowSelectedHandler(AddressOf VerifyLicense)
 
             'Formのtitleでバージョン表示
-            Me.Icon = AppResources.MagOperationAlarm
+            Me.Icon = My.Resources.MagOperationAlarm
             Me.Text = Application.ProductName & " Ver" & Application.ProductVersion
             ApplyToolTips()
             ResetAlarmForm()

@@ -32,7 +32,7 @@ Public Class AlarmForm2
             mParent = CType(Owner, AlarmForm)
 
             'このフォームのアイコン設定
-            Icon = AppResources.MagOperationAlarm
+            Icon = My.Resources.MagOperationAlarm
 
             '画面タイトル設定
             Text = mParent.Text

@@ -815,16 +815,16 @@ Public Class AlarmManager
             ' play nothing. Background mode returns without waiting for the sound.
             Select Case soundId
                 Case 1
-                    soundStream = AppResources.se1
+                    soundStream = My.Resources.se1
                     My.Computer.Audio.Play(soundStream, AudioPlayMode.Background)
                 Case 2
-                    soundStream = AppResources.se2
+                    soundStream = My.Resources.se2
                     My.Computer.Audio.Play(soundStream, AudioPlayMode.Background)
                 Case 3
-                    soundStream = AppResources.se3
+                    soundStream = My.Resources.se3
                     My.Computer.Audio.Play(soundStream, AudioPlayMode.Background)
                 Case 4
-                    soundStream = AppResources.se4
+                    soundStream = My.Resources.se4
                     My.Computer.Audio.Play(soundStream, AudioPlayMode.Background)
             End Select
         Catch ex As Exception
