@@ -102,7 +102,7 @@ Partial Class AlarmForm
         Me.TabControlSetting.Margin = New System.Windows.Forms.Padding(4)
         Me.TabControlSetting.Name = "TabControlSetting"
         Me.TabControlSetting.SelectedIndex = 0
-        Me.TabControlSetting.Size = New System.Drawing.Size(CloseButtonLeft, RegistTopAlarm)
+        Me.TabControlSetting.Size = New System.Drawing.Size(TabControlBaseWidth, TabControlBaseHeight)
         Me.TabControlSetting.TabIndex = 1
         '
         'TabPageAlarm
@@ -158,11 +158,11 @@ Partial Class AlarmForm
         'DateTimePickerCompletedDate
         '
         Me.DateTimePickerCompletedDate.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
-        Me.DateTimePickerCompletedDate.Location = New System.Drawing.Point(6, DefaultMarginAlarm)
+        Me.DateTimePickerCompletedDate.Location = New System.Drawing.Point(6, 20)
         Me.DateTimePickerCompletedDate.Name = "DateTimePickerCompletedDate"
         Me.DateTimePickerCompletedDate.Size = New System.Drawing.Size(172, 23)
         Me.DateTimePickerCompletedDate.TabIndex = 19
-        Me.DateTimePickerCompletedDate.Value = New Date(2022, 11, 12, 6, 9, DefaultMarginAlarm, 0)
+        Me.DateTimePickerCompletedDate.Value = New Date(2022, 11, 12, 6, 9, 20, 0)
         '
         'TextBoxAlarmPriority
         '
@@ -175,7 +175,7 @@ Partial Class AlarmForm
         '
         'ButtonAlarmNameEdit
         '
-        Me.ButtonAlarmNameEdit.Location = New System.Drawing.Point(GroupBoxHeightAlarm, 27)
+        Me.ButtonAlarmNameEdit.Location = New System.Drawing.Point(NameEditButtonLeftRegistered, 27)
         Me.ButtonAlarmNameEdit.Name = "ButtonAlarmNameEdit"
         Me.ButtonAlarmNameEdit.Size = New System.Drawing.Size(150, 36)
         Me.ButtonAlarmNameEdit.TabIndex = 3
@@ -184,7 +184,7 @@ Partial Class AlarmForm
         '
         'ButtonRumblingAlarmSearch
         '
-        Me.ButtonRumblingAlarmSearch.Location = New System.Drawing.Point(816, RegistRowLeftAlarm)
+        Me.ButtonRumblingAlarmSearch.Location = New System.Drawing.Point(816, SearchButtonTop)
         Me.ButtonRumblingAlarmSearch.Name = "ButtonRumblingAlarmSearch"
         Me.ButtonRumblingAlarmSearch.Size = New System.Drawing.Size(150, 36)
         Me.ButtonRumblingAlarmSearch.TabIndex = 105
@@ -193,7 +193,7 @@ Partial Class AlarmForm
         '
         'LabelRingingAlarmCntValue
         '
-        Me.LabelRingingAlarmCntValue.Location = New System.Drawing.Point(ButtonLeftAlarm, 175)
+        Me.LabelRingingAlarmCntValue.Location = New System.Drawing.Point(CountValueLeft, 175)
         Me.LabelRingingAlarmCntValue.Name = "LabelRingingAlarmCntValue"
         Me.LabelRingingAlarmCntValue.Size = New System.Drawing.Size(75, 16)
         Me.LabelRingingAlarmCntValue.TabIndex = 110
@@ -203,7 +203,7 @@ Partial Class AlarmForm
         'LabelRingingAlarmCnt
         '
         Me.LabelRingingAlarmCnt.AutoSize = True
-        Me.LabelRingingAlarmCnt.Location = New System.Drawing.Point(ButtonTopAlarm, 175)
+        Me.LabelRingingAlarmCnt.Location = New System.Drawing.Point(CountLabelLeft, 175)
         Me.LabelRingingAlarmCnt.Name = "LabelRingingAlarmCnt"
         Me.LabelRingingAlarmCnt.Size = New System.Drawing.Size(104, 16)
         Me.LabelRingingAlarmCnt.TabIndex = 109
@@ -211,7 +211,7 @@ Partial Class AlarmForm
         '
         'LabelDisplayAlarmCntValue
         '
-        Me.LabelDisplayAlarmCntValue.Location = New System.Drawing.Point(ButtonLeftAlarm, 149)
+        Me.LabelDisplayAlarmCntValue.Location = New System.Drawing.Point(CountValueLeft, 149)
         Me.LabelDisplayAlarmCntValue.Name = "LabelDisplayAlarmCntValue"
         Me.LabelDisplayAlarmCntValue.Size = New System.Drawing.Size(75, 16)
         Me.LabelDisplayAlarmCntValue.TabIndex = 108
@@ -220,7 +220,7 @@ Partial Class AlarmForm
         '
         'LabelAlarmAllCntValue
         '
-        Me.LabelAlarmAllCntValue.Location = New System.Drawing.Point(ButtonLeftAlarm, 123)
+        Me.LabelAlarmAllCntValue.Location = New System.Drawing.Point(CountValueLeft, 123)
         Me.LabelAlarmAllCntValue.Name = "LabelAlarmAllCntValue"
         Me.LabelAlarmAllCntValue.Size = New System.Drawing.Size(75, 16)
         Me.LabelAlarmAllCntValue.TabIndex = 107
@@ -230,7 +230,7 @@ Partial Class AlarmForm
         'LabelDisplayAlarmCnt
         '
         Me.LabelDisplayAlarmCnt.AutoSize = True
-        Me.LabelDisplayAlarmCnt.Location = New System.Drawing.Point(ButtonTopAlarm, 149)
+        Me.LabelDisplayAlarmCnt.Location = New System.Drawing.Point(CountLabelLeft, 149)
         Me.LabelDisplayAlarmCnt.Name = "LabelDisplayAlarmCnt"
         Me.LabelDisplayAlarmCnt.Size = New System.Drawing.Size(104, 16)
         Me.LabelDisplayAlarmCnt.TabIndex = 106
@@ -239,7 +239,7 @@ Partial Class AlarmForm
         'LabelAlarmAllCnt
         '
         Me.LabelAlarmAllCnt.AutoSize = True
-        Me.LabelAlarmAllCnt.Location = New System.Drawing.Point(ButtonTopAlarm, 123)
+        Me.LabelAlarmAllCnt.Location = New System.Drawing.Point(CountLabelLeft, 123)
         Me.LabelAlarmAllCnt.Name = "LabelAlarmAllCnt"
         Me.LabelAlarmAllCnt.Size = New System.Drawing.Size(88, 16)
         Me.LabelAlarmAllCnt.TabIndex = 105
@@ -247,7 +247,7 @@ Partial Class AlarmForm
         '
         'ButtonAlarmNameSearchReset
         '
-        Me.ButtonAlarmNameSearchReset.Location = New System.Drawing.Point(660, RegistRowLeftAlarm)
+        Me.ButtonAlarmNameSearchReset.Location = New System.Drawing.Point(660, SearchButtonTop)
         Me.ButtonAlarmNameSearchReset.Name = "ButtonAlarmNameSearchReset"
         Me.ButtonAlarmNameSearchReset.Size = New System.Drawing.Size(150, 36)
         Me.ButtonAlarmNameSearchReset.TabIndex = 104
@@ -256,7 +256,7 @@ Partial Class AlarmForm
         '
         'ButtonAlarmNameSearch
         '
-        Me.ButtonAlarmNameSearch.Location = New System.Drawing.Point(504, RegistRowLeftAlarm)
+        Me.ButtonAlarmNameSearch.Location = New System.Drawing.Point(504, SearchButtonTop)
         Me.ButtonAlarmNameSearch.Name = "ButtonAlarmNameSearch"
         Me.ButtonAlarmNameSearch.Size = New System.Drawing.Size(150, 36)
         Me.ButtonAlarmNameSearch.TabIndex = 103
@@ -265,8 +265,8 @@ Partial Class AlarmForm
         '
         'TextBoxAlarmNameSearch
         '
-        Me.TextBoxAlarmNameSearch.Location = New System.Drawing.Point(119, RegistRowTopAlarm)
-        Me.TextBoxAlarmNameSearch.MaxLength = DesignHeightAlarm
+        Me.TextBoxAlarmNameSearch.Location = New System.Drawing.Point(119, SearchBoxTop)
+        Me.TextBoxAlarmNameSearch.MaxLength = MaxAlarmNameLength
         Me.TextBoxAlarmNameSearch.Name = "TextBoxAlarmNameSearch"
         Me.TextBoxAlarmNameSearch.Size = New System.Drawing.Size(379, 23)
         Me.TextBoxAlarmNameSearch.TabIndex = 102
@@ -274,7 +274,7 @@ Partial Class AlarmForm
         'LabelAlarmNameSearch
         '
         Me.LabelAlarmNameSearch.AutoSize = True
-        Me.LabelAlarmNameSearch.Location = New System.Drawing.Point(8, 597)
+        Me.LabelAlarmNameSearch.Location = New System.Drawing.Point(8, SearchRowTop)
         Me.LabelAlarmNameSearch.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
         Me.LabelAlarmNameSearch.Name = "LabelAlarmNameSearch"
         Me.LabelAlarmNameSearch.Size = New System.Drawing.Size(104, 16)
@@ -284,9 +284,9 @@ Partial Class AlarmForm
         'CheckBoxListFilterEnable
         '
         Me.CheckBoxListFilterEnable.AutoSize = True
-        Me.CheckBoxListFilterEnable.Location = New System.Drawing.Point(ListColumnLeft, 597)
+        Me.CheckBoxListFilterEnable.Location = New System.Drawing.Point(FilterCheckBoxLeft, SearchRowTop)
         Me.CheckBoxListFilterEnable.Name = "CheckBoxListFilterEnable"
-        Me.CheckBoxListFilterEnable.Size = New System.Drawing.Size(133, DefaultMarginAlarm)
+        Me.CheckBoxListFilterEnable.Size = New System.Drawing.Size(133, 20)
         Me.CheckBoxListFilterEnable.TabIndex = 106
         Me.CheckBoxListFilterEnable.Text = "未完了のみ表示"
         Me.CheckBoxListFilterEnable.UseVisualStyleBackColor = True
@@ -297,7 +297,7 @@ Partial Class AlarmForm
         Me.ButtonInputReset.Location = New System.Drawing.Point(349, 142)
         Me.ButtonInputReset.Name = "ButtonInputReset"
         Me.ButtonInputReset.Size = New System.Drawing.Size(150, 36)
-        Me.ButtonInputReset.TabIndex = DefaultMarginAlarm
+        Me.ButtonInputReset.TabIndex = 20
         Me.ButtonInputReset.Text = "リセット（クリア）"
         Me.ButtonInputReset.UseVisualStyleBackColor = True
         '
@@ -314,11 +314,11 @@ Partial Class AlarmForm
         'DateTimePickerAlarm
         '
         Me.DateTimePickerAlarm.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
-        Me.DateTimePickerAlarm.Location = New System.Drawing.Point(6, DefaultMarginAlarm)
+        Me.DateTimePickerAlarm.Location = New System.Drawing.Point(6, 20)
         Me.DateTimePickerAlarm.Name = "DateTimePickerAlarm"
         Me.DateTimePickerAlarm.Size = New System.Drawing.Size(172, 23)
         Me.DateTimePickerAlarm.TabIndex = 5
-        Me.DateTimePickerAlarm.Value = New Date(2022, 11, 12, 6, 9, DefaultMarginAlarm, 0)
+        Me.DateTimePickerAlarm.Value = New Date(2022, 11, 12, 6, 9, 20, 0)
         '
         'DataGridViewAlarm
         '
@@ -328,7 +328,7 @@ Partial Class AlarmForm
         Me.DataGridViewAlarm.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.DataGridViewAlarm.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.ColumnAlarmName, Me.ColumnAlarmDate, Me.ColumnSetDate, Me.ColumnAlarmCycle, Me.ColumnAlarmStatus, Me.ColumnPriority, Me.ColumnAny1, Me.ColumnCompletedDate})
         Me.DataGridViewAlarm.Location = New System.Drawing.Point(18, 200)
-        Me.DataGridViewAlarm.MinimumSize = New System.Drawing.Size(CloseButtonTop, PanelHeightAlarm)
+        Me.DataGridViewAlarm.MinimumSize = New System.Drawing.Size(GridBaseWidth, GridHeightRegistered)
         Me.DataGridViewAlarm.MultiSelect = False
         Me.DataGridViewAlarm.Name = "DataGridViewAlarm"
         Me.DataGridViewAlarm.ReadOnly = True
@@ -336,7 +336,7 @@ Partial Class AlarmForm
         Me.DataGridViewAlarm.RowHeadersWidth = 51
         Me.DataGridViewAlarm.RowTemplate.Height = 21
         Me.DataGridViewAlarm.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
-        Me.DataGridViewAlarm.Size = New System.Drawing.Size(CloseButtonTop, PanelHeightAlarm)
+        Me.DataGridViewAlarm.Size = New System.Drawing.Size(GridBaseWidth, GridHeightRegistered)
         Me.DataGridViewAlarm.TabIndex = 24
         '
         'ColumnAlarmName
@@ -344,7 +344,7 @@ Partial Class AlarmForm
         Me.ColumnAlarmName.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.None
         Me.ColumnAlarmName.Frozen = True
         Me.ColumnAlarmName.HeaderText = AlarmNameHeader
-        Me.ColumnAlarmName.MaxInputLength = DesignHeightAlarm
+        Me.ColumnAlarmName.MaxInputLength = MaxAlarmNameLength
         Me.ColumnAlarmName.MinimumWidth = 6
         Me.ColumnAlarmName.Name = "ColumnAlarmName"
         Me.ColumnAlarmName.ReadOnly = True
@@ -472,7 +472,7 @@ Partial Class AlarmForm
         Me.RadioButtonAlarmStatusDisable.Location = New System.Drawing.Point(208, 22)
         Me.RadioButtonAlarmStatusDisable.MinimumSize = New System.Drawing.Size(90, 0)
         Me.RadioButtonAlarmStatusDisable.Name = "RadioButtonAlarmStatusDisable"
-        Me.RadioButtonAlarmStatusDisable.Size = New System.Drawing.Size(90, DefaultMarginAlarm)
+        Me.RadioButtonAlarmStatusDisable.Size = New System.Drawing.Size(90, 20)
         Me.RadioButtonAlarmStatusDisable.TabIndex = 15
         Me.RadioButtonAlarmStatusDisable.TabStop = True
         Me.RadioButtonAlarmStatusDisable.Text = "無効"
@@ -484,7 +484,7 @@ Partial Class AlarmForm
         Me.RadioButtonAlarmStatusDone.Location = New System.Drawing.Point(112, 22)
         Me.RadioButtonAlarmStatusDone.MinimumSize = New System.Drawing.Size(90, 0)
         Me.RadioButtonAlarmStatusDone.Name = "RadioButtonAlarmStatusDone"
-        Me.RadioButtonAlarmStatusDone.Size = New System.Drawing.Size(90, DefaultMarginAlarm)
+        Me.RadioButtonAlarmStatusDone.Size = New System.Drawing.Size(90, 20)
         Me.RadioButtonAlarmStatusDone.TabIndex = 14
         Me.RadioButtonAlarmStatusDone.TabStop = True
         Me.RadioButtonAlarmStatusDone.Text = "完了"
@@ -497,7 +497,7 @@ Partial Class AlarmForm
         Me.RadioButtonAlarmStatusEnable.Location = New System.Drawing.Point(16, 22)
         Me.RadioButtonAlarmStatusEnable.MinimumSize = New System.Drawing.Size(90, 0)
         Me.RadioButtonAlarmStatusEnable.Name = "RadioButtonAlarmStatusEnable"
-        Me.RadioButtonAlarmStatusEnable.Size = New System.Drawing.Size(90, DefaultMarginAlarm)
+        Me.RadioButtonAlarmStatusEnable.Size = New System.Drawing.Size(90, 20)
         Me.RadioButtonAlarmStatusEnable.TabIndex = 13
         Me.RadioButtonAlarmStatusEnable.TabStop = True
         Me.RadioButtonAlarmStatusEnable.Text = "未完了"
@@ -520,10 +520,10 @@ Partial Class AlarmForm
         'RadioButtonAlarmCycleYear
         '
         Me.RadioButtonAlarmCycleYear.AutoSize = True
-        Me.RadioButtonAlarmCycleYear.Location = New System.Drawing.Point(402, DefaultMarginAlarm)
+        Me.RadioButtonAlarmCycleYear.Location = New System.Drawing.Point(402, 20)
         Me.RadioButtonAlarmCycleYear.MinimumSize = New System.Drawing.Size(90, 0)
         Me.RadioButtonAlarmCycleYear.Name = "RadioButtonAlarmCycleYear"
-        Me.RadioButtonAlarmCycleYear.Size = New System.Drawing.Size(90, DefaultMarginAlarm)
+        Me.RadioButtonAlarmCycleYear.Size = New System.Drawing.Size(90, 20)
         Me.RadioButtonAlarmCycleYear.TabIndex = 11
         Me.RadioButtonAlarmCycleYear.TabStop = True
         Me.RadioButtonAlarmCycleYear.Text = "毎年"
@@ -532,10 +532,10 @@ Partial Class AlarmForm
         'RadioButtonAlarmCycleMonth
         '
         Me.RadioButtonAlarmCycleMonth.AutoSize = True
-        Me.RadioButtonAlarmCycleMonth.Location = New System.Drawing.Point(305, DefaultMarginAlarm)
+        Me.RadioButtonAlarmCycleMonth.Location = New System.Drawing.Point(305, 20)
         Me.RadioButtonAlarmCycleMonth.MinimumSize = New System.Drawing.Size(90, 0)
         Me.RadioButtonAlarmCycleMonth.Name = "RadioButtonAlarmCycleMonth"
-        Me.RadioButtonAlarmCycleMonth.Size = New System.Drawing.Size(90, DefaultMarginAlarm)
+        Me.RadioButtonAlarmCycleMonth.Size = New System.Drawing.Size(90, 20)
         Me.RadioButtonAlarmCycleMonth.TabIndex = 10
         Me.RadioButtonAlarmCycleMonth.TabStop = True
         Me.RadioButtonAlarmCycleMonth.Text = "毎月"
@@ -544,10 +544,10 @@ Partial Class AlarmForm
         'RadioButtonAlarmCycleWeek
         '
         Me.RadioButtonAlarmCycleWeek.AutoSize = True
-        Me.RadioButtonAlarmCycleWeek.Location = New System.Drawing.Point(208, DefaultMarginAlarm)
+        Me.RadioButtonAlarmCycleWeek.Location = New System.Drawing.Point(208, 20)
         Me.RadioButtonAlarmCycleWeek.MinimumSize = New System.Drawing.Size(90, 0)
         Me.RadioButtonAlarmCycleWeek.Name = "RadioButtonAlarmCycleWeek"
-        Me.RadioButtonAlarmCycleWeek.Size = New System.Drawing.Size(90, DefaultMarginAlarm)
+        Me.RadioButtonAlarmCycleWeek.Size = New System.Drawing.Size(90, 20)
         Me.RadioButtonAlarmCycleWeek.TabIndex = 9
         Me.RadioButtonAlarmCycleWeek.TabStop = True
         Me.RadioButtonAlarmCycleWeek.Text = "毎週"
@@ -556,10 +556,10 @@ Partial Class AlarmForm
         'RadioButtonAlarmCycleDay
         '
         Me.RadioButtonAlarmCycleDay.AutoSize = True
-        Me.RadioButtonAlarmCycleDay.Location = New System.Drawing.Point(112, DefaultMarginAlarm)
+        Me.RadioButtonAlarmCycleDay.Location = New System.Drawing.Point(112, 20)
         Me.RadioButtonAlarmCycleDay.MinimumSize = New System.Drawing.Size(90, 0)
         Me.RadioButtonAlarmCycleDay.Name = "RadioButtonAlarmCycleDay"
-        Me.RadioButtonAlarmCycleDay.Size = New System.Drawing.Size(90, DefaultMarginAlarm)
+        Me.RadioButtonAlarmCycleDay.Size = New System.Drawing.Size(90, 20)
         Me.RadioButtonAlarmCycleDay.TabIndex = 8
         Me.RadioButtonAlarmCycleDay.TabStop = True
         Me.RadioButtonAlarmCycleDay.Text = "毎日"
@@ -569,10 +569,10 @@ Partial Class AlarmForm
         '
         Me.RadioButtonAlarmCycleOnce.AutoSize = True
         Me.RadioButtonAlarmCycleOnce.Checked = True
-        Me.RadioButtonAlarmCycleOnce.Location = New System.Drawing.Point(16, DefaultMarginAlarm)
+        Me.RadioButtonAlarmCycleOnce.Location = New System.Drawing.Point(16, 20)
         Me.RadioButtonAlarmCycleOnce.MinimumSize = New System.Drawing.Size(90, 0)
         Me.RadioButtonAlarmCycleOnce.Name = "RadioButtonAlarmCycleOnce"
-        Me.RadioButtonAlarmCycleOnce.Size = New System.Drawing.Size(90, DefaultMarginAlarm)
+        Me.RadioButtonAlarmCycleOnce.Size = New System.Drawing.Size(90, 20)
         Me.RadioButtonAlarmCycleOnce.TabIndex = 7
         Me.RadioButtonAlarmCycleOnce.TabStop = True
         Me.RadioButtonAlarmCycleOnce.Text = "一回限り"
@@ -592,9 +592,9 @@ Partial Class AlarmForm
         '
         Me.TextBoxAlarmName.Location = New System.Drawing.Point(7, 34)
         Me.TextBoxAlarmName.Margin = New System.Windows.Forms.Padding(4)
-        Me.TextBoxAlarmName.MaxLength = DesignHeightAlarm
+        Me.TextBoxAlarmName.MaxLength = MaxAlarmNameLength
         Me.TextBoxAlarmName.Name = "TextBoxAlarmName"
-        Me.TextBoxAlarmName.Size = New System.Drawing.Size(GroupBoxTopAlarm, 23)
+        Me.TextBoxAlarmName.Size = New System.Drawing.Size(NameBoxWidthRegistered, 23)
         Me.TextBoxAlarmName.TabIndex = 2
         '
         'TabPageSystem
@@ -679,7 +679,7 @@ Partial Class AlarmForm
         Me.CheckBoxMultiProc.AutoSize = True
         Me.CheckBoxMultiProc.Location = New System.Drawing.Point(37, 230)
         Me.CheckBoxMultiProc.Name = "CheckBoxMultiProc"
-        Me.CheckBoxMultiProc.Size = New System.Drawing.Size(160, DefaultMarginAlarm)
+        Me.CheckBoxMultiProc.Size = New System.Drawing.Size(160, 20)
         Me.CheckBoxMultiProc.TabIndex = 28
         Me.CheckBoxMultiProc.Text = "多重起動を許可する"
         Me.CheckBoxMultiProc.UseVisualStyleBackColor = True
@@ -737,7 +737,7 @@ Partial Class AlarmForm
         'LabelMaintenance
         '
         Me.LabelMaintenance.AutoSize = True
-        Me.LabelMaintenance.Location = New System.Drawing.Point(DefaultMarginAlarm, 273)
+        Me.LabelMaintenance.Location = New System.Drawing.Point(20, 273)
         Me.LabelMaintenance.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
         Me.LabelMaintenance.Name = "LabelMaintenance"
         Me.LabelMaintenance.Size = New System.Drawing.Size(79, 16)
@@ -785,7 +785,7 @@ Partial Class AlarmForm
         'LabelRegist
         '
         Me.LabelRegist.AutoSize = True
-        Me.LabelRegist.Location = New System.Drawing.Point(DefaultMarginAlarm, 494)
+        Me.LabelRegist.Location = New System.Drawing.Point(20, 494)
         Me.LabelRegist.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
         Me.LabelRegist.Name = "LabelRegist"
         Me.LabelRegist.Size = New System.Drawing.Size(71, 16)
@@ -802,7 +802,7 @@ Partial Class AlarmForm
         Me.GroupBoxAlarmSound.Location = New System.Drawing.Point(33, 79)
         Me.GroupBoxAlarmSound.Name = "GroupBoxAlarmSound"
         Me.GroupBoxAlarmSound.Size = New System.Drawing.Size(524, 57)
-        Me.GroupBoxAlarmSound.TabIndex = DefaultMarginAlarm
+        Me.GroupBoxAlarmSound.TabIndex = 20
         Me.GroupBoxAlarmSound.TabStop = False
         Me.GroupBoxAlarmSound.Text = "アラーム音"
         '
@@ -811,7 +811,7 @@ Partial Class AlarmForm
         Me.RadioButtonSound4.AutoSize = True
         Me.RadioButtonSound4.Location = New System.Drawing.Point(412, 22)
         Me.RadioButtonSound4.Name = "RadioButtonSound4"
-        Me.RadioButtonSound4.Size = New System.Drawing.Size(84, DefaultMarginAlarm)
+        Me.RadioButtonSound4.Size = New System.Drawing.Size(84, 20)
         Me.RadioButtonSound4.TabIndex = 25
         Me.RadioButtonSound4.TabStop = True
         Me.RadioButtonSound4.Text = "サウンドD"
@@ -822,7 +822,7 @@ Partial Class AlarmForm
         Me.RadioButtonSound3.AutoSize = True
         Me.RadioButtonSound3.Location = New System.Drawing.Point(305, 22)
         Me.RadioButtonSound3.Name = "RadioButtonSound3"
-        Me.RadioButtonSound3.Size = New System.Drawing.Size(85, DefaultMarginAlarm)
+        Me.RadioButtonSound3.Size = New System.Drawing.Size(85, 20)
         Me.RadioButtonSound3.TabIndex = 24
         Me.RadioButtonSound3.TabStop = True
         Me.RadioButtonSound3.Text = "サウンドC"
@@ -833,7 +833,7 @@ Partial Class AlarmForm
         Me.RadioButtonSound2.AutoSize = True
         Me.RadioButtonSound2.Location = New System.Drawing.Point(198, 22)
         Me.RadioButtonSound2.Name = "RadioButtonSound2"
-        Me.RadioButtonSound2.Size = New System.Drawing.Size(84, DefaultMarginAlarm)
+        Me.RadioButtonSound2.Size = New System.Drawing.Size(84, 20)
         Me.RadioButtonSound2.TabIndex = 23
         Me.RadioButtonSound2.TabStop = True
         Me.RadioButtonSound2.Text = "サウンドB"
@@ -844,7 +844,7 @@ Partial Class AlarmForm
         Me.RadioButtonSound1.AutoSize = True
         Me.RadioButtonSound1.Location = New System.Drawing.Point(91, 22)
         Me.RadioButtonSound1.Name = "RadioButtonSound1"
-        Me.RadioButtonSound1.Size = New System.Drawing.Size(84, DefaultMarginAlarm)
+        Me.RadioButtonSound1.Size = New System.Drawing.Size(84, 20)
         Me.RadioButtonSound1.TabIndex = 22
         Me.RadioButtonSound1.TabStop = True
         Me.RadioButtonSound1.Text = "サウンドA"
@@ -855,7 +855,7 @@ Partial Class AlarmForm
         Me.RadioButtonSoundNone.AutoSize = True
         Me.RadioButtonSoundNone.Location = New System.Drawing.Point(16, 22)
         Me.RadioButtonSoundNone.Name = "RadioButtonSoundNone"
-        Me.RadioButtonSoundNone.Size = New System.Drawing.Size(69, DefaultMarginAlarm)
+        Me.RadioButtonSoundNone.Size = New System.Drawing.Size(69, 20)
         Me.RadioButtonSoundNone.TabIndex = 21
         Me.RadioButtonSoundNone.TabStop = True
         Me.RadioButtonSoundNone.Text = "音無し"
@@ -864,7 +864,7 @@ Partial Class AlarmForm
         'LabelKihon
         '
         Me.LabelKihon.AutoSize = True
-        Me.LabelKihon.Location = New System.Drawing.Point(DefaultMarginAlarm, 18)
+        Me.LabelKihon.Location = New System.Drawing.Point(20, 18)
         Me.LabelKihon.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
         Me.LabelKihon.Name = "LabelKihon"
         Me.LabelKihon.Size = New System.Drawing.Size(71, 16)
@@ -878,7 +878,7 @@ Partial Class AlarmForm
         Me.CheckBoxStartUpReg.CheckState = System.Windows.Forms.CheckState.Checked
         Me.CheckBoxStartUpReg.Location = New System.Drawing.Point(33, 47)
         Me.CheckBoxStartUpReg.Name = "CheckBoxStartUpReg"
-        Me.CheckBoxStartUpReg.Size = New System.Drawing.Size(408, DefaultMarginAlarm)
+        Me.CheckBoxStartUpReg.Size = New System.Drawing.Size(408, 20)
         Me.CheckBoxStartUpReg.TabIndex = 19
         Me.CheckBoxStartUpReg.Text = "スタートアップに登録（鳴動するアラームが無ければ自動終了）"
         Me.CheckBoxStartUpReg.UseVisualStyleBackColor = True
@@ -898,7 +898,7 @@ Partial Class AlarmForm
         '
         'ButtonClose
         '
-        Me.ButtonClose.Location = New System.Drawing.Point(ListColumnWidth, RegistWidthAlarm)
+        Me.ButtonClose.Location = New System.Drawing.Point(CloseButtonBaseLeft, CloseButtonBaseTop)
         Me.ButtonClose.Margin = New System.Windows.Forms.Padding(4)
         Me.ButtonClose.Name = "ButtonClose"
         Me.ButtonClose.Size = New System.Drawing.Size(150, 36)
@@ -945,7 +945,7 @@ Partial Class AlarmForm
         Me.Font = New System.Drawing.Font("MS UI Gothic", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.Margin = New System.Windows.Forms.Padding(4)
         Me.MaximumSize = New System.Drawing.Size(1628, 4320)
-        Me.MinimumSize = New System.Drawing.Size(FormWidthAlarm, ListWidthAlarm)
+        Me.MinimumSize = New System.Drawing.Size(MinimumFormWidth, MinimumFormHeight)
         Me.Name = "FrmMain"
         Me.Text = "PrideVo"
         Me.TabControlSetting.ResumeLayout(False)

@@ -149,7 +149,7 @@ Partial Public Class AlarmForm
                 ' The last slot is always an empty placeholder. Example: at length 20 (19 terms
                 ' plus the slot) a term is still added, giving 21. The next attempt shows message
                 ' 212, so at most 20 terms are kept.
-                If Searches.SearchTerms.Length > DefaultMarginAlarm Then
+                If Searches.SearchTerms.Length > MaxSearchTerms Then
                     Messages.ShowMessage(DataService.GetLocalizedMessage(212), MessageBoxIcon.Exclamation)
                     Return
                 ElseIf Searches.SearchTerms.Length > 1 AndAlso Not String.Equals(Me.TextBoxAlarmNameSearch.Text, Searches.SearchTerms(Searches.SearchTerms.Length - 2)) Then
@@ -264,8 +264,7 @@ Partial Public Class AlarmForm
                 .Frozen = True
                 .Name = "ColumnAlarmName"
                 .HeaderText = AlarmNameHeader
-                ' &H5000 is 20480 characters.
-                .MaxInputLength = DesignHeightAlarm
+                .MaxInputLength = MaxAlarmNameLength
                 .ReadOnly = True
                 .Resizable = DataGridViewTriState.[False]
                 .Width = 728

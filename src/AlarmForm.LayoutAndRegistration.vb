@@ -22,33 +22,33 @@ Partial Class AlarmForm
             height_sa = Me.Size.Height - Me.MinimumSize.Height
 
             '設定タブ（全体）
-            TabControlSetting.Width = CloseButtonLeft + width_sa
-            TabControlSetting.Height = RegistTopAlarm + height_sa
+            TabControlSetting.Width = TabControlBaseWidth + width_sa
+            TabControlSetting.Height = TabControlBaseHeight + height_sa
 
-            LabelAlarmAllCnt.Location = New Point(ButtonTopAlarm + width_sa, LabelAlarmAllCnt.Location.Y)
-            LabelAlarmAllCntValue.Location = New Point(ButtonLeftAlarm + width_sa, LabelAlarmAllCntValue.Location.Y)
-            LabelDisplayAlarmCnt.Location = New Point(ButtonTopAlarm + width_sa, LabelDisplayAlarmCnt.Location.Y)
-            LabelDisplayAlarmCntValue.Location = New Point(ButtonLeftAlarm + width_sa, LabelDisplayAlarmCntValue.Location.Y)
-            LabelRingingAlarmCnt.Location = New Point(ButtonTopAlarm + width_sa, LabelRingingAlarmCnt.Location.Y)
-            LabelRingingAlarmCntValue.Location = New Point(ButtonLeftAlarm + width_sa, LabelRingingAlarmCntValue.Location.Y)
+            LabelAlarmAllCnt.Location = New Point(CountLabelLeft + width_sa, LabelAlarmAllCnt.Location.Y)
+            LabelAlarmAllCntValue.Location = New Point(CountValueLeft + width_sa, LabelAlarmAllCntValue.Location.Y)
+            LabelDisplayAlarmCnt.Location = New Point(CountLabelLeft + width_sa, LabelDisplayAlarmCnt.Location.Y)
+            LabelDisplayAlarmCntValue.Location = New Point(CountValueLeft + width_sa, LabelDisplayAlarmCntValue.Location.Y)
+            LabelRingingAlarmCnt.Location = New Point(CountLabelLeft + width_sa, LabelRingingAlarmCnt.Location.Y)
+            LabelRingingAlarmCntValue.Location = New Point(CountValueLeft + width_sa, LabelRingingAlarmCntValue.Location.Y)
 
 
             '設定タブ（アラーム一覧」)
-            DataGridViewAlarm.Width = CloseButtonTop + width_sa
+            DataGridViewAlarm.Width = GridBaseWidth + width_sa
             ' The base height is stored by SetRegistMode, so the grid grows from the height of
             ' whichever mode was set last.
             DataGridViewAlarm.Height = Searches.ErrorCode + height_sa
 
-            LabelAlarmNameSearch.Location = New Point(LabelAlarmNameSearch.Location.X, 597 + height_sa)
-            TextBoxAlarmNameSearch.Location = New Point(TextBoxAlarmNameSearch.Location.X, RegistRowTopAlarm + height_sa)
-            ButtonAlarmNameSearch.Location = New Point(ButtonAlarmNameSearch.Location.X, RegistRowLeftAlarm + height_sa)
-            ButtonAlarmNameSearchReset.Location = New Point(ButtonAlarmNameSearchReset.Location.X, RegistRowLeftAlarm + height_sa)
+            LabelAlarmNameSearch.Location = New Point(LabelAlarmNameSearch.Location.X, SearchRowTop + height_sa)
+            TextBoxAlarmNameSearch.Location = New Point(TextBoxAlarmNameSearch.Location.X, SearchBoxTop + height_sa)
+            ButtonAlarmNameSearch.Location = New Point(ButtonAlarmNameSearch.Location.X, SearchButtonTop + height_sa)
+            ButtonAlarmNameSearchReset.Location = New Point(ButtonAlarmNameSearchReset.Location.X, SearchButtonTop + height_sa)
 
-            ButtonRumblingAlarmSearch.Location = New Point(ButtonRumblingAlarmSearch.Location.X, RegistRowLeftAlarm + height_sa)
-            CheckBoxListFilterEnable.Location = New Point(ListColumnLeft + width_sa, 597 + height_sa)
+            ButtonRumblingAlarmSearch.Location = New Point(ButtonRumblingAlarmSearch.Location.X, SearchButtonTop + height_sa)
+            CheckBoxListFilterEnable.Location = New Point(FilterCheckBoxLeft + width_sa, SearchRowTop + height_sa)
 
             '「閉じる」ボタンは、「リスト」の下に配置する
-            ButtonClose.Location = New Point(ListColumnWidth + width_sa, RegistWidthAlarm + height_sa)
+            ButtonClose.Location = New Point(CloseButtonBaseLeft + width_sa, CloseButtonBaseTop + height_sa)
 
         Catch ex As Exception
         End Try
@@ -103,15 +103,15 @@ Partial Class AlarmForm
             ' follow the other.
             If mainte_enable Then
 
-                TextBoxAlarmName.Width = GroupBoxTopAlarm
-                ButtonAlarmNameEdit.Location = New Point(GroupBoxHeightAlarm, ButtonAlarmNameEdit.Location.Y)
+                TextBoxAlarmName.Width = NameBoxWidthRegistered
+                ButtonAlarmNameEdit.Location = New Point(NameEditButtonLeftRegistered, ButtonAlarmNameEdit.Location.Y)
 
                 'アラーム一覧の項目を追加
                 'アラーム一覧の位置を変更する
-                DataGridViewAlarm.Size = New Size(DataGridViewAlarm.Size.Width, PanelHeightAlarm)
+                DataGridViewAlarm.Size = New Size(DataGridViewAlarm.Size.Width, GridHeightRegistered)
                 ' Storing the base height lets the next Resize add height_sa to it. Until then the
                 ' grid keeps the base height.
-                Searches.ErrorCode = PanelHeightAlarm
+                Searches.ErrorCode = GridHeightRegistered
 
                 'アラーム一覧の列のVisibleをTrueにする
                 DataGridViewAlarm.Columns(5).Visible = True
@@ -156,12 +156,12 @@ Partial Class AlarmForm
 
             Else
 
-                TextBoxAlarmName.Width = TabControlTopAlarm
-                ButtonAlarmNameEdit.Location = New Point(TabControlHeightAlarm, ButtonAlarmNameEdit.Location.Y)
+                TextBoxAlarmName.Width = NameBoxWidthUnregistered
+                ButtonAlarmNameEdit.Location = New Point(NameEditButtonLeftUnregistered, ButtonAlarmNameEdit.Location.Y)
 
                 'アラーム一覧の位置を変更する
-                DataGridViewAlarm.Size = New Size(DataGridViewAlarm.Size.Width, PanelWidthAlarm)
-                Searches.ErrorCode = PanelWidthAlarm
+                DataGridViewAlarm.Size = New Size(DataGridViewAlarm.Size.Width, GridHeightUnregistered)
+                Searches.ErrorCode = GridHeightUnregistered
 
 
                 'アラーム一覧の列のVisibleをFalseにする

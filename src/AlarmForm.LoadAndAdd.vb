@@ -68,7 +68,7 @@ Partial Public Class AlarmForm
                 Try
                     ' If Split throws, splitRecord keeps the one-element array it was declared
                     ' with.
-                    splitRecord = Split(Options.AlarmNameSearchText, CsvQuoteTabSeparator)
+                    splitRecord = Split(Options.AlarmNameSearchText, QuotedTabSeparator)
                 Catch ex As Exception
                 End Try
 
@@ -220,7 +220,7 @@ Partial Public Class AlarmForm
         Try
             'アラーム入力画面を表示
             EditDialog = New AlarmNameEditForm
-            EditDialog.TextBoxAlarmName.MaxLength = DesignHeightAlarm
+            EditDialog.TextBoxAlarmName.MaxLength = MaxAlarmNameLength
             EditDialog.TextBoxAlarmName.Text = TextBoxAlarmName.Text
             EditDialog.ShowDialog(Me)
             ' The name box is overwritten only when the dialog was not cancelled.
@@ -269,7 +269,7 @@ Partial Public Class AlarmForm
             End If
 
             '表示件数が最大値に達している場合はエラー
-            If AlarmGrid.Rows.Count >= DesignWidthAlarm Then
+            If AlarmGrid.Rows.Count >= MaxAlarmCount Then
                 Messages.ShowMessage(DataService.GetLocalizedMessage(203), MessageBoxIcon.Error)
                 Exit Sub
             End If

@@ -298,9 +298,9 @@ Partial Public Class AlarmForm
                   If String.IsNullOrEmpty(ttt(iLoop)) Then
                     Exit For
                   End If
-                  ' iLoop runs from 0 to DefaultMarginAlarm, so at most DefaultMarginAlarm + 1
+                  ' iLoop runs from 0 to MaxSearchTerms, so at most MaxSearchTerms + 1
                   ' entries are replayed. With 3, at most 4 searches run.
-                  If iLoop > DefaultMarginAlarm Then
+                  If iLoop > MaxSearchTerms Then
                     Exit For
                   End If
                   Me.TextBoxAlarmNameSearch.Text = ttt(iLoop)
@@ -476,7 +476,7 @@ Partial Public Class AlarmForm
         Throw New Exception("終了処理を中断しました。")
       End If
       ' The last slot of FilterOrder is never saved, because the loop stops at Length - 2. For
-      ' {"a", "b", ""} the result is "a", CsvQuoteTabSeparator, "b".
+      ' {"a", "b", ""} the result is "a", QuotedTabSeparator, "b".
       If Searches.SearchTerms.Length > 1 Then
         ' 検索履歴を設定に退避する
         For ITERATOR = 0 To Searches.SearchTerms.Length - 2
@@ -489,7 +489,7 @@ Partial Public Class AlarmForm
           If ITERATOR = 0 Then
             Options.AlarmNameSearchText = Searches.SearchTerms(ITERATOR)
           Else
-            Options.AlarmNameSearchText = Options.AlarmNameSearchText & CsvQuoteTabSeparator & Searches.SearchTerms(ITERATOR)
+            Options.AlarmNameSearchText = Options.AlarmNameSearchText & QuotedTabSeparator & Searches.SearchTerms(ITERATOR)
           End If
         Next
       Else

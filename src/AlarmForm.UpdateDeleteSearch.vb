@@ -432,7 +432,7 @@ Partial Public Class AlarmForm
                 End If
             Else
                 '02.03.2021
-                If Searches.SearchTerms.Length > DefaultMarginAlarm Then
+                If Searches.SearchTerms.Length > MaxSearchTerms Then
                     Messages.ShowMessage(DataService.GetLocalizedMessage(212), MessageBoxIcon.Warning)
                     Exit Try
                 End If

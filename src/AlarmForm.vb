@@ -4,17 +4,17 @@ Imports System.Runtime.InteropServices
 Partial Public Class AlarmForm
     Inherits System.Windows.Forms.Form
 
-    Friend Const DesignWidthAlarm As Integer = 18278
-    Friend Const DesignHeightAlarm As Integer = 20480
-    Friend Const DefaultMarginAlarm As Integer = 20
+    Friend Const MaxAlarmCount As Integer = 18278
+    Friend Const MaxAlarmNameLength As Integer = 20480
+    Friend Const MaxSearchTerms As Integer = 20
     Friend Const DefaultTabIndexAlarm As Integer = 3
-    Friend Const PanelWidthAlarm As Integer = 422
-    Friend Const PanelHeightAlarm As Integer = 380
+    Friend Const GridHeightUnregistered As Integer = 422
+    Friend Const GridHeightRegistered As Integer = 380
     ''' <summary>
     ''' Goes between quoted fields, so the values a and b joined with it and wrapped in outer quotes
-    ''' give "a"&lt;tab&gt;"b". The result is tab-separated even though the name says Csv.
+    ''' give "a"&lt;tab&gt;"b".
     ''' </summary>
-    Friend Const CsvQuoteTabSeparator As String = """" & vbTab & """"
+    Friend Const QuotedTabSeparator As String = """" & vbTab & """"
     ''' <summary>
     ''' The Japanese strings are header captions. Changing one changes the text users and exported
     ''' files see.
@@ -27,24 +27,24 @@ Partial Public Class AlarmForm
     Friend Const PriorityHeader As String = "優先度"
     Friend Const CompletedDateHeader As String = "完了日付"
     Friend Const EncodedColumnCaption As String = "5ouF5b2T"
-    Private Const TabControlTopAlarm As Integer = 1058
-    Private Const TabControlHeightAlarm As Integer = 1072
-    Private Const GroupBoxTopAlarm As Integer = 546
-    Private Const GroupBoxHeightAlarm As Integer = 560
-    Friend Const FormWidthAlarm As Integer = 1280
-    Private Const ButtonTopAlarm As Integer = 1042
-    Private Const ButtonLeftAlarm As Integer = 1147
-    Private Const CloseButtonLeft As Integer = 1238
-    Private Const CloseButtonTop As Integer = 1212
-    Private Const ListColumnLeft As Integer = 1090
-    Private Const ListColumnWidth As Integer = 1097
-    Friend Const ListWidthAlarm As Integer = 768
-    Private Const RegistTopAlarm As Integer = 659
-    Private Const RegistLeftAlarm As Integer = 597
-    Private Const RegistRowTopAlarm As Integer = 594
-    Private Const RegistRowLeftAlarm As Integer = 586
+    Private Const NameBoxWidthUnregistered As Integer = 1058
+    Private Const NameEditButtonLeftUnregistered As Integer = 1072
+    Private Const NameBoxWidthRegistered As Integer = 546
+    Private Const NameEditButtonLeftRegistered As Integer = 560
+    Friend Const MinimumFormWidth As Integer = 1280
+    Private Const CountLabelLeft As Integer = 1042
+    Private Const CountValueLeft As Integer = 1147
+    Private Const TabControlBaseWidth As Integer = 1238
+    Private Const GridBaseWidth As Integer = 1212
+    Private Const FilterCheckBoxLeft As Integer = 1090
+    Private Const CloseButtonBaseLeft As Integer = 1097
+    Friend Const MinimumFormHeight As Integer = 768
+    Private Const TabControlBaseHeight As Integer = 659
+    Private Const SearchRowTop As Integer = 597
+    Private Const SearchBoxTop As Integer = 594
+    Private Const SearchButtonTop As Integer = 586
     Private Const RegistRowGapAlarm As Integer = 597
-    Private Const RegistWidthAlarm As Integer = 680
+    Private Const CloseButtonBaseTop As Integer = 680
 
     Friend RecordFactory As SettingsFormatter
 

@@ -61,7 +61,7 @@ Public Class AlarmManager
             state.IsTopmost = False
             state.SearchText = ""
             state.IsSilent = False
-            state.ErrorCode = 422
+            state.ErrorCode = AlarmForm.GridHeightUnregistered
             state.Token = ""
             ' ランダムなバイト配列を作成する
             ReDim state.Nonce(crand.Next(0, 5))
@@ -98,11 +98,11 @@ Public Class AlarmManager
             settings.AlarmNameSearchText = ""
             settings.RumblingAlarmSearchFlag = False
             ' 起動時の幅
-            settings.FormWidth = 1280
+            settings.FormWidth = AlarmForm.MinimumFormWidth
             ' 起動時の高さ
-            settings.FormHeight = 768
+            settings.FormHeight = AlarmForm.MinimumFormHeight
             ' 列任意１項目の見出し
-            settings.ColumnAny1Name = My.Forms.AlarmForm.Messages.DecodeText("5ouF5b2T", True)
+            settings.ColumnAny1Name = My.Forms.AlarmForm.Messages.DecodeText(AlarmForm.EncodedColumnCaption, True)
             ' ステータス「未完了」のアラームを出力対象にする
             settings.OutputCsvTargetEnable = False
             ' ステータス「完了」のアラームを出力対象にする
@@ -338,7 +338,7 @@ Public Class AlarmManager
                         decoded = My.Forms.AlarmForm.Messages.DecodeText(p.Value, True)
                         ' The cap is (20480 + 3) * 20 = 409660 characters, the 3 being quote, tab
                         ' and quote.
-                        settings.AlarmNameSearchText = Left(decoded, (20480 + ("""" & vbTab & """").Length) * 20)
+                        settings.AlarmNameSearchText = Left(decoded, (AlarmForm.MaxAlarmNameLength + AlarmForm.QuotedTabSeparator.Length) * AlarmForm.MaxSearchTerms)
 
                     Case "RumblingAlarmSearchFlg"
                         decoded = WebUtility.HtmlDecode(p.Value)
@@ -351,8 +351,8 @@ Public Class AlarmManager
                                 settings.FormWidth = CInt(p.Value)
                                 ' Widths below 1280 are raised to 1280. Larger values are kept
                                 ' without an upper bound.
-                                If settings.FormWidth < 1280 Then
-                                    settings.FormWidth = 1280
+                                If settings.FormWidth < AlarmForm.MinimumFormWidth Then
+                                    settings.FormWidth = AlarmForm.MinimumFormWidth
                                 End If
                             End If
                         End If
@@ -364,8 +364,8 @@ Public Class AlarmManager
                                 settings.FormHeight = CInt(p.Value)
                                 ' Heights below 768 are raised to 768. Larger values are kept
                                 ' without an upper bound.
-                                If settings.FormHeight < 768 Then
-                                    settings.FormHeight = 768
+                                If settings.FormHeight < AlarmForm.MinimumFormHeight Then
+                                    settings.FormHeight = AlarmForm.MinimumFormHeight
                                 End If
                             End If
                         End If
@@ -543,7 +543,7 @@ Public Class AlarmManager
             ' the empty string after it, but a final line without a terminator is dropped. Index
             ' 18277 is the last one read, so at most 18278 rows are added.
             For i As Integer = 0 To count - 2
-                If i > 18277 Then
+                If i > AlarmForm.MaxAlarmCount - 1 Then
                     Exit For
                 End If
                 Dim fields As String() = lines(i).Split(ControlChars.Tab)
@@ -555,10 +555,10 @@ Public Class AlarmManager
                     If j = 0 Then
                         If state.IsMultiLine Then
                             ' Alarm names are cut to 20480 characters in either layout.
-                            cell.Value = Left(fields(j), 20480)
+                            cell.Value = Left(fields(j), AlarmForm.MaxAlarmNameLength)
                         Else
                             decoded = My.Forms.AlarmForm.Messages.DecodeText(fields(j), True)
-                            cell.Value = Left(decoded, 20480)
+                            cell.Value = Left(decoded, AlarmForm.MaxAlarmNameLength)
                         End If
                     ElseIf j = 5 Then
                         ' In the compatibility layout two empty cells go in before field 5, so

@@ -79,7 +79,7 @@ Friend Class MessageNotifier
             End If
             ' 1行に "キー"<tab>"値" の1項目
             For Each line As String In text.Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
-                Dim fields As String() = Split(line.Substring(1, line.Length - 2), AlarmForm.CsvQuoteTabSeparator)
+                Dim fields As String() = Split(line.Substring(1, line.Length - 2), AlarmForm.QuotedTabSeparator)
                 items(fields(0)) = fields(1)
             Next
             result = True
@@ -100,7 +100,7 @@ Friend Class MessageNotifier
         Try
             Dim text As New StringBuilder()
             For Each item As KeyValuePair(Of String, String) In items
-                text.Append("""" & item.Key & AlarmForm.CsvQuoteTabSeparator & item.Value & """" & vbCrLf)
+                text.Append("""" & item.Key & AlarmForm.QuotedTabSeparator & item.Value & """" & vbCrLf)
             Next
             Dim data As Byte() = Encoding.UTF8.GetBytes(text.ToString())
             Using aes As Aes = CreateAes(), encryptor As ICryptoTransform = aes.CreateEncryptor()

@@ -99,7 +99,7 @@ Public Class AlarmManagerTests
             settings.StartUpFlag = False
             settings.AlarmSoundId = 0
             settings.AlarmFrequency = 7
-            settings.AlarmNameSearchText = "pump" & AlarmForm.CsvQuoteTabSeparator & "red"
+            settings.AlarmNameSearchText = "pump" & AlarmForm.QuotedTabSeparator & "red"
             settings.FormWidth = 1500
             settings.FormHeight = 900
             settings.ColumnAny1Name = "担 & <x>"

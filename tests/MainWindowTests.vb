@@ -55,7 +55,7 @@ Public Class MainWindowTests
             run.AddAlarm("", setDate)
             Assert.StartsWith("無題 ", form.DataGridViewAlarm.Rows(0).Cells(0).Value.ToString())
 
-            form.AlarmGrid.Rows.AddRange(Enumerable.Range(0, AlarmForm.DesignWidthAlarm - form.AlarmGrid.RowCount).Select(
+            form.AlarmGrid.Rows.AddRange(Enumerable.Range(0, AlarmForm.MaxAlarmCount - form.AlarmGrid.RowCount).Select(
                 Function(index)
                     Dim row As New DataGridViewRow()
                     row.CreateCells(form.AlarmGrid, "x" & index, Today, Today, "一回限り", "未完了", "", "", "")
@@ -64,7 +64,7 @@ Public Class MainWindowTests
             run.Messages.Clear()
             run.AddAlarm("one too many", setDate)
             Assert.Equal(run.Texts(203), run.Messages)
-            Assert.Equal(AlarmForm.DesignWidthAlarm, form.AlarmGrid.RowCount)
+            Assert.Equal(AlarmForm.MaxAlarmCount, form.AlarmGrid.RowCount)
         End Using
     End Sub
 
