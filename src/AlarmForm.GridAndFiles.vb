@@ -16,13 +16,13 @@ Partial Public Class AlarmForm
         ' is cleared.
         Try
             '下記の項目は空にする
-            Input.Id = ""
-            Input.Priority = ""
-            Input.Owner = ""
+            Input.Name = ""
+            Input.SetDate = ""
+            Input.Cycle = ""
             Input.Status = ""
-            Input.Category = ""
-            Input.Remarks = ""
-            Input.Detail = ""
+            Input.Priority = ""
+            Input.Any1 = ""
+            Input.CompletedDate = ""
         Catch ex As Exception
 
         End Try

@@ -37,7 +37,7 @@ Partial Class AlarmForm
             DataGridViewAlarm.Width = GridBaseWidth + width_sa
             ' The base height is stored by SetRegistMode, so the grid grows from the height of
             ' whichever mode was set last.
-            DataGridViewAlarm.Height = Searches.ErrorCode + height_sa
+            DataGridViewAlarm.Height = Searches.GridBaseHeight + height_sa
 
             LabelAlarmNameSearch.Location = New Point(LabelAlarmNameSearch.Location.X, SearchRowTop + height_sa)
             TextBoxAlarmNameSearch.Location = New Point(TextBoxAlarmNameSearch.Location.X, SearchBoxTop + height_sa)
@@ -111,7 +111,7 @@ Partial Class AlarmForm
                 DataGridViewAlarm.Size = New Size(DataGridViewAlarm.Size.Width, GridHeightRegistered)
                 ' Storing the base height lets the next Resize add height_sa to it. Until then the
                 ' grid keeps the base height.
-                Searches.ErrorCode = GridHeightRegistered
+                Searches.GridBaseHeight = GridHeightRegistered
 
                 'アラーム一覧の列のVisibleをTrueにする
                 DataGridViewAlarm.Columns(5).Visible = True
@@ -161,7 +161,7 @@ Partial Class AlarmForm
 
                 'アラーム一覧の位置を変更する
                 DataGridViewAlarm.Size = New Size(DataGridViewAlarm.Size.Width, GridHeightUnregistered)
-                Searches.ErrorCode = GridHeightUnregistered
+                Searches.GridBaseHeight = GridHeightUnregistered
 
 
                 'アラーム一覧の列のVisibleをFalseにする
@@ -664,15 +664,15 @@ Partial Class AlarmForm
     Private Sub CopyAlarmToState(ByVal row As Integer)
 
         Try
-            ' This stores the raw cell text. Cell 5 goes to ANY_1 and cell 6 to ANY_2, and a
+            ' This stores the raw cell text. Cell 5 goes to Priority and cell 6 to Any1, and a
             ' failing cell stops the copy with earlier fields already stored.
-            Input.Id = DataGridViewAlarm.Rows(row).Cells(0).Value.ToString()
-            Input.Priority = DataGridViewAlarm.Rows(row).Cells(2).Value.ToString()
-            Input.Owner = DataGridViewAlarm.Rows(row).Cells(3).Value.ToString()
+            Input.Name = DataGridViewAlarm.Rows(row).Cells(0).Value.ToString()
+            Input.SetDate = DataGridViewAlarm.Rows(row).Cells(2).Value.ToString()
+            Input.Cycle = DataGridViewAlarm.Rows(row).Cells(3).Value.ToString()
             Input.Status = DataGridViewAlarm.Rows(row).Cells(4).Value.ToString()
-            Input.Category = DataGridViewAlarm.Rows(row).Cells(5).Value.ToString()
-            Input.Remarks = DataGridViewAlarm.Rows(row).Cells(6).Value.ToString()
-            Input.Detail = DataGridViewAlarm.Rows(row).Cells(7).Value.ToString()
+            Input.Priority = DataGridViewAlarm.Rows(row).Cells(5).Value.ToString()
+            Input.Any1 = DataGridViewAlarm.Rows(row).Cells(6).Value.ToString()
+            Input.CompletedDate = DataGridViewAlarm.Rows(row).Cells(7).Value.ToString()
         Catch ex As Exception
         End Try
 

@@ -19,7 +19,7 @@ Partial Public Class AlarmForm
 
         Try
             Messages = New MessageNotifier(Me)
-            RecordFactory = New SettingsFormatter()
+            Formatter = New SettingsFormatter()
             DataService = New AlarmManager(Me)
             Dim ncnt As Integer = 0
             Dim splitRecord As String() = New String(0) {}
@@ -127,9 +127,9 @@ Partial Public Class AlarmForm
 
             OnAlarmFormResize(Nothing, Nothing)
 
-            ' OnAlarmSelectionChanged returns early while IsEnabled is True, and clearing it here
+            ' OnAlarmSelectionChanged returns early while IsLoading is True, and clearing it here
             ' lets later selections load rows into the editor.
-            Searches.IsEnabled = False
+            Searches.IsLoading = False
 
             ncnt = 0
 
@@ -237,14 +237,14 @@ Partial Public Class AlarmForm
     Private Sub OnAddAlarmClick(sender As Object, e As EventArgs) Handles ButtonAlarmAdd.Click
 
 
-        ' IsModified blocks a second add while one is running. This exit is outside Try, so the
+        ' IsProcessing blocks a second add while one is running. This exit is outside Try, so the
         ' Finally block does not clear the flag the running add still owns.
-        If Searches.IsModified = True Then
+        If Searches.IsProcessing = True Then
             Messages.ShowMessage(DataService.GetLocalizedMessage(209), MessageBoxIcon.Error)
             Exit Sub
         End If
 
-        Searches.IsModified = True
+        Searches.IsProcessing = True
 
         Dim newrow1 As DataGridViewRow
         Dim newrow2 As DataGridViewRow
@@ -356,7 +356,7 @@ Partial Public Class AlarmForm
             ' The new row was inserted at index 0, so row 0 is the one just added.
             DataGridViewAlarm.Rows(0).Selected = True
 
-            ' Selection changes are ignored while IsModified is True, so the new row is loaded
+            ' Selection changes are ignored while IsProcessing is True, so the new row is loaded
             ' into the editor here explicitly.
             LoadAlarmIntoEditor(0)
             ColorizeRows(DataGridViewAlarm)
@@ -372,7 +372,7 @@ Partial Public Class AlarmForm
             ButtonStartUpBoot.Enabled = True
             ButtonDoneDelete.Enabled = True
 
-            Searches.IsModified = False
+            Searches.IsProcessing = False
         End Try
     End Sub
 
@@ -429,11 +429,11 @@ Partial Public Class AlarmForm
             End If
 
             'アラーム追加中は処理中断
-            If Searches.IsModified = True Then
+            If Searches.IsProcessing = True Then
                 Exit Sub
             End If
 
-            If Searches.IsEnabled = True Then
+            If Searches.IsLoading = True Then
                 Exit Sub
             End If
             LoadAlarmIntoEditor(DataGridViewAlarm.CurrentCell.RowIndex)

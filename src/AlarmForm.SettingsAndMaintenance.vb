@@ -22,8 +22,8 @@ Partial Public Class AlarmForm
       ' selected one act.
       If RadioButtonSoundNone.Checked Then
         Options.AlarmSoundId = 0
-        ' While the form loads (IsEnabled) the setting changes but no sound plays or stops.
-        If Not Searches.IsEnabled Then
+        ' While the form loads (IsLoading) the setting changes but no sound plays or stops.
+        If Not Searches.IsLoading Then
           ' サウンドを停止する
           My.Computer.Audio.Stop()
         End If
@@ -40,7 +40,7 @@ Partial Public Class AlarmForm
     Try
       If RadioButtonSound1.Checked Then
         Options.AlarmSoundId = 1
-        If Not Searches.IsEnabled Then
+        If Not Searches.IsLoading Then
           DataService.playSound(Options.AlarmSoundId)
         End If
       End If
@@ -54,7 +54,7 @@ Partial Public Class AlarmForm
     Try
       If RadioButtonSound2.Checked Then
         Options.AlarmSoundId = 2
-        If Not Searches.IsEnabled Then
+        If Not Searches.IsLoading Then
           DataService.playSound(Options.AlarmSoundId)
         End If
       End If
@@ -68,7 +68,7 @@ Partial Public Class AlarmForm
     Try
       If RadioButtonSound3.Checked Then
         Options.AlarmSoundId = 3
-        If Not Searches.IsEnabled Then
+        If Not Searches.IsLoading Then
           DataService.playSound(Options.AlarmSoundId)
         End If
       End If
@@ -82,7 +82,7 @@ Partial Public Class AlarmForm
     Try
       If RadioButtonSound4.Checked Then
         Options.AlarmSoundId = 4
-        If Not Searches.IsEnabled Then
+        If Not Searches.IsLoading Then
           DataService.playSound(Options.AlarmSoundId)
         End If
       End If
@@ -141,14 +141,14 @@ Partial Public Class AlarmForm
   '********************************************************
   ' チェックボックス：リストフィルター行をクリック時の処理
   Private Sub ApplyAlarmFilter(sender As Object, e As EventArgs) Handles CheckBoxListFilterEnable.Click
-    If Searches.IsModified = True Then
+    If Searches.IsProcessing = True Then
       ' The click is undone: the box shows the filter as it stays.
       CheckBoxListFilterEnable.Checked = Options.FilterEnable
       ' 実行中のため処理中断
       Call Messages.ShowMessage(DataService.GetLocalizedMessage(209), MessageBoxIcon.Error)
       Exit Sub
     Else
-      Searches.IsModified = True
+      Searches.IsProcessing = True
       ' List updates stay blocked until the second Finally, which also covers the search replay.
       Searches.NoAlarmListUpdate = True
     End If
@@ -273,21 +273,21 @@ Partial Public Class AlarmForm
       Call ColorizeRows(DataGridViewAlarm)
       ' The busy flag is cleared only after recoloring, so another handler cannot start
       ' mid-rebuild.
-      Searches.IsModified = False
+      Searches.IsProcessing = False
     End Try
 
     'フィルター初期設定状態にする
     Try
-      ' A FilterOrder of length 1 holds no history. Length - 2 indexes the last entry before the
+      ' A SearchTerms of length 1 holds no history. Length - 2 indexes the last entry before the
       ' trailing slot.
       If Not Searches.SearchTerms.Length = 1 Then
-        If Not Searches.IsEnabled Then
+        If Not Searches.IsLoading Then
           If Not Searches.FilterCommitFailure And Not String.IsNullOrEmpty(Searches.SearchTerms(Searches.SearchTerms.Length - 2)) Then
             ' History is replayed only after the filter was just turned off, i.e. when the full
             ' list was restored.
             If Not Options.FilterEnable Then
 
-              ' The old entries are copied before FilterOrder is reset to a single empty slot, so
+              ' The old entries are copied before SearchTerms is reset to a single empty slot, so
               ' the loop below reads the previous history.
               Dim ttt(Searches.SearchTerms.Length - 1) As String
               ttt = Searches.SearchTerms.Clone()
@@ -322,13 +322,13 @@ Partial Public Class AlarmForm
   '********************************************************
   ' 未完了を削除ボタン処理
   Private Sub DeleteIncompleteAlarms(sender As Object, e As EventArgs) Handles ButtonEnableDelete.Click
-    If Searches.IsModified = True Then
+    If Searches.IsProcessing = True Then
       ' 実行中のため処理中断
       Call Messages.ShowMessage(DataService.GetLocalizedMessage(209), MessageBoxIcon.Error)
       Exit Sub
     Else
       ' Controls are disabled before the confirmation box so nothing can start while it is open.
-      Searches.IsModified = True
+      Searches.IsProcessing = True
       Me.TabControlSetting.Enabled = False
       Me.ButtonAlarmAdd.Enabled = False
       Me.ButtonAlarmUpdate.Enabled = False
@@ -358,19 +358,19 @@ Partial Public Class AlarmForm
       Me.ButtonStartUpBoot.Enabled = True
       Me.ButtonDoneDelete.Enabled = True
       Me.ButtonDisableDelete.Enabled = True
-      Searches.IsModified = False
+      Searches.IsProcessing = False
     End Try
 
   End Sub
   '********************************************************
   ' 無効を削除ボタン処理
   Private Sub DeleteDisabledAlarms(sender As Object, e As EventArgs) Handles ButtonDisableDelete.Click
-    If Searches.IsModified = True Then
+    If Searches.IsProcessing = True Then
       ' 実行中のため処理中断
       Call Messages.ShowMessage(DataService.GetLocalizedMessage(209), MessageBoxIcon.Error)
       Exit Sub
     Else
-      Searches.IsModified = True
+      Searches.IsProcessing = True
       Me.TabControlSetting.Enabled = False
       Me.ButtonAlarmAdd.Enabled = False
       Me.ButtonAlarmUpdate.Enabled = False
@@ -399,19 +399,19 @@ Partial Public Class AlarmForm
       Me.ButtonStartUpBoot.Enabled = True
       Me.ButtonDoneDelete.Enabled = True
       Me.ButtonDisableDelete.Enabled = True
-      Searches.IsModified = False
+      Searches.IsProcessing = False
     End Try
 
   End Sub
   '********************************************************
   ' 完了を削除ボタン処理
   Private Sub DeleteCompletedAlarms(sender As Object, e As EventArgs) Handles ButtonDoneDelete.Click
-    If Searches.IsModified = True Then
+    If Searches.IsProcessing = True Then
       ' 実行中のため処理中断
       Call Messages.ShowMessage(DataService.GetLocalizedMessage(209), MessageBoxIcon.Error)
       Exit Sub
     Else
-      Searches.IsModified = True
+      Searches.IsProcessing = True
       Me.TabControlSetting.Enabled = False
       Me.ButtonAlarmAdd.Enabled = False
       Me.ButtonAlarmUpdate.Enabled = False
@@ -440,7 +440,7 @@ Partial Public Class AlarmForm
       Me.ButtonStartUpBoot.Enabled = True
       Me.ButtonDoneDelete.Enabled = True
       Me.ButtonDisableDelete.Enabled = True
-      Searches.IsModified = False
+      Searches.IsProcessing = False
     End Try
 
   End Sub
@@ -448,9 +448,9 @@ Partial Public Class AlarmForm
   Private Sub OpenInfoDialog(sender As Object, e As EventArgs) Handles ButtonOutPutCSV.Click
     Try
 
-      _alarmLogWriter = New AlarmCsvExportForm()
+      CsvExportDialog = New AlarmCsvExportForm()
       ' 任意のタイミングでフォームを表示します。 
-      _alarmLogWriter.ShowDialog(Me)
+      CsvExportDialog.ShowDialog(Me)
 
     Catch ex As Exception
       ' 例外が発生した時の処理
@@ -462,12 +462,12 @@ Partial Public Class AlarmForm
   Private Sub SaveAndClose(sender As Object, e As EventArgs) Handles ButtonClose.Click
     '設定をファイルに保存
     Dim strSetting As Dictionary(Of String, String) = New Dictionary(Of String, String)
-    If Searches.IsModified = True Then
+    If Searches.IsProcessing = True Then
       ' 実行中のため処理中断
       Call Messages.ShowMessage(DataService.GetLocalizedMessage(209), MessageBoxIcon.Error)
       Exit Sub
     Else
-      Searches.IsModified = True
+      Searches.IsProcessing = True
     End If
     Try
       If Not SaveAlarmData() Then
@@ -475,7 +475,7 @@ Partial Public Class AlarmForm
         ' The throw jumps to Catch, which lets the user choose to close without saving.
         Throw New Exception("終了処理を中断しました。")
       End If
-      ' The last slot of FilterOrder is never saved, because the loop stops at Length - 2. For
+      ' The last slot of SearchTerms is never saved, because the loop stops at Length - 2. For
       ' {"a", "b", ""} the result is "a", QuotedTabSeparator, "b".
       If Searches.SearchTerms.Length > 1 Then
         ' 検索履歴を設定に退避する
@@ -524,7 +524,7 @@ Partial Public Class AlarmForm
       End If
     Finally
       ' The busy flag is cleared on every path, including after Close or when the user declines.
-      Searches.IsModified = False
+      Searches.IsProcessing = False
     End Try
 
   End Sub

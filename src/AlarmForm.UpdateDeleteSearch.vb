@@ -2,21 +2,21 @@ Partial Public Class AlarmForm
     Inherits Form
 
     ''' <summary>
-    ''' Edits the alarm selected in Input.Id. The full list (AlarmGrid) and the shown
+    ''' Edits the alarm selected in Input.Name. The full list (AlarmGrid) and the shown
     ''' list (DataGridViewAlarm) are updated in separate passes, so both need the same new values.
     ''' </summary>
     Private Sub ButtonAlarmUpdate_Click(sender As Object, e As EventArgs) Handles ButtonAlarmUpdate.Click
 
         '03.10.2019 Alarm update
 
-        If Searches.IsModified Then
-            ' Every handler here checks and sets Searches.IsModified, so only one grid operation
+        If Searches.IsProcessing Then
+            ' Every handler here checks and sets Searches.IsProcessing, so only one grid operation
             ' runs at a time. Each Finally clears it again.
             Messages.ShowMessage(DataService.GetLocalizedMessage(209), MessageBoxIcon.Error)
             Exit Sub
         End If
 
-        Searches.IsModified = True
+        Searches.IsProcessing = True
 
         ButtonAlarmAdd.Enabled = False
         ButtonAlarmUpdate.Enabled = False
@@ -31,17 +31,17 @@ Partial Public Class AlarmForm
             Dim alarmExists As Boolean
             ' The name is looked up in the shown list, not the full list. An alarm hidden by the
             ' current search or filter is treated as missing.
-            alarmExists = ContainsAlarmName(DataGridViewAlarm, Input.Id)
+            alarmExists = ContainsAlarmName(DataGridViewAlarm, Input.Name)
             If alarmExists Then
 
                 ' There is no Exit For. Every row whose name equals the old name gets the new
                 ' values.
                 For i1 As Integer = 0 To AlarmGrid.Rows.Count - 1
-                    If Object.Equals(AlarmGrid.Rows(i1).Cells(0).Value, Input.Id) Then
+                    If Object.Equals(AlarmGrid.Rows(i1).Cells(0).Value, Input.Name) Then
 
                         ' Renaming to a name that already exists in the full list is refused.
                         ' Keeping the same name passes. And evaluates both sides.
-                        If Not String.Equals(Input.Id, GetAlarmNameOrDefault()) And ContainsAlarmName(AlarmGrid, GetAlarmNameOrDefault()) Then
+                        If Not String.Equals(Input.Name, GetAlarmNameOrDefault()) And ContainsAlarmName(AlarmGrid, GetAlarmNameOrDefault()) Then
                             Messages.ShowMessage(DataService.GetLocalizedMessage(204), MessageBoxIcon.Error)
                             ' Exit Sub inside Try still runs Finally. Update and Delete stay
                             ' disabled on this path.
@@ -70,7 +70,7 @@ Partial Public Class AlarmForm
                 ' unchanged, so they are matched by the old name again.
                 For i2 As Integer = 0 To DataGridViewAlarm.Rows.Count - 1
 
-                    If Object.Equals(DataGridViewAlarm.Rows(i2).Cells(0).Value, Input.Id) Then
+                    If Object.Equals(DataGridViewAlarm.Rows(i2).Cells(0).Value, Input.Name) Then
 
                         DataGridViewAlarm.Rows(i2).Cells(0).Value = GetAlarmNameOrDefault()
                         '03.10.2019
@@ -113,7 +113,7 @@ Partial Public Class AlarmForm
             DataGridViewAlarm.Enabled = True
             ButtonStartUpBoot.Enabled = True
             ButtonDoneDelete.Enabled = True
-            Searches.IsModified = False
+            Searches.IsProcessing = False
         End Try
 
     End Sub
@@ -125,12 +125,12 @@ Partial Public Class AlarmForm
 
         'Delete alarm
 
-        If Searches.IsModified Then
+        If Searches.IsProcessing Then
             Messages.ShowMessage(DataService.GetLocalizedMessage(209), MessageBoxIcon.Error)
             Exit Sub
         End If
 
-        Searches.IsModified = True
+        Searches.IsProcessing = True
         Searches.IsDeleting = True
 
         ButtonAlarmAdd.Enabled = False
@@ -149,7 +149,7 @@ Partial Public Class AlarmForm
 
             ' Comparing a String with Nothing treats Nothing as "". So this is true only for a
             ' non-empty selection that differs from the typed name.
-            If Input.Id <> Nothing And Not String.Equals(Input.Id, alarmName) Then
+            If Input.Name <> Nothing And Not String.Equals(Input.Name, alarmName) Then
                 ' Only a warning. The delete still goes ahead with the typed name.
                 Messages.ShowMessage(DataService.GetLocalizedMessage(207), MessageBoxIcon.Warning)
             End If
@@ -193,7 +193,7 @@ Partial Public Class AlarmForm
             ButtonStartUpBoot.Enabled = True
             ButtonDoneDelete.Enabled = True
             Searches.IsDeleting = False
-            Searches.IsModified = False
+            Searches.IsProcessing = False
         End Try
     End Sub
 
@@ -203,12 +203,12 @@ Partial Public Class AlarmForm
     Private Sub ButtonAlarmNameSearchReset_Click(sender As Object, e As EventArgs) Handles ButtonAlarmNameSearchReset.Click
 
         '05.09.2019
-        If Searches.IsModified Then
+        If Searches.IsProcessing Then
             Messages.ShowMessage(DataService.GetLocalizedMessage(209), MessageBoxIcon.Error)
             Exit Sub
         End If
 
-        Searches.IsModified = True
+        Searches.IsProcessing = True
         Searches.IsSearching = True
 
         '09.09.2019
@@ -275,7 +275,7 @@ Partial Public Class AlarmForm
 
             ColorizeRows(DataGridViewAlarm)
 
-            Searches.IsModified = False
+            Searches.IsProcessing = False
         End Try
 
 
@@ -315,13 +315,13 @@ Partial Public Class AlarmForm
                 e.SuppressKeyPress = True
             ElseIf e.KeyCode = Keys.F2 Then
 
-                If Not Searches.IsModified Then
+                If Not Searches.IsProcessing Then
                     ' Key auto-repeat fires KeyDown again while F2 is held. This flag stops the
                     ' saved text from being overwritten by the history text.
                     If Not Searches.IsShowingHistory Then
                         Try
 
-                            Searches.IsModified = True
+                            Searches.IsProcessing = True
                             Searches.IsShowingHistory = True
 
                             '23.09.2019
@@ -352,7 +352,7 @@ Partial Public Class AlarmForm
 
                         Catch ex As Exception
                         Finally
-                            Searches.IsModified = False
+                            Searches.IsProcessing = False
                         End Try
 
                     End If
@@ -399,12 +399,12 @@ Partial Public Class AlarmForm
         End If
 
         '06.09.2019
-        If Searches.IsModified Then
+        If Searches.IsProcessing Then
             Messages.ShowMessage(DataService.GetLocalizedMessage(209), MessageBoxIcon.Error)
             Exit Sub
         End If
 
-        Searches.IsModified = True
+        Searches.IsProcessing = True
         Searches.IsSearching = True
 
         ButtonAlarmNameSearch.Enabled = False
@@ -462,7 +462,7 @@ Partial Public Class AlarmForm
             ColorizeRows(DataGridViewAlarm)
 
             '06.09.2019
-            Searches.IsModified = False
+            Searches.IsProcessing = False
         End Try
 
         Try
@@ -482,12 +482,12 @@ Partial Public Class AlarmForm
     ''' Shows only the alarms that are due now and ignores the list filter checkbox.
     ''' </summary>
     Private Sub ButtonRumblingAlarmSearch_Click(sender As Object, e As EventArgs) Handles ButtonRumblingAlarmSearch.Click
-        If Searches.IsModified Then
+        If Searches.IsProcessing Then
             Messages.ShowMessage(DataService.GetLocalizedMessage(209), MessageBoxIcon.Error)
             Exit Sub
         End If
 
-        Searches.IsModified = True
+        Searches.IsProcessing = True
 
         ' These flags and the yellow-green button stay set after this handler ends. The next name
         ' search or a reset clears them.
@@ -553,7 +553,7 @@ Partial Public Class AlarmForm
 
             ColorizeRows(DataGridViewAlarm)
 
-            Searches.IsModified = False
+            Searches.IsProcessing = False
         End Try
 
     End Sub

@@ -46,7 +46,7 @@ Partial Public Class AlarmForm
     Private Const RegistRowGapAlarm As Integer = 597
     Private Const CloseButtonBaseTop As Integer = 680
 
-    Friend RecordFactory As SettingsFormatter
+    Friend Formatter As SettingsFormatter
 
     Friend Messages As MessageNotifier
 
@@ -60,7 +60,7 @@ Partial Public Class AlarmForm
 
     Friend ReminderForm As AlarmForm2
 
-    Friend _alarmLogWriter As AlarmCsvExportForm
+    Friend CsvExportDialog As AlarmCsvExportForm
 
     ''' <summary>
     ''' This field is not WithEvents, so Handles clauses cannot bind its events. Handlers must be

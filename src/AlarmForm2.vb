@@ -112,8 +112,8 @@ Public Class AlarmForm2
                     ' The open page's edits are stored first, so the duplicate check and the
                     ' write-back see them.
                     mUnique(mId) = GetAlarmName()
-                    mAlarm(mId).Category = mParent.RemoveLineBreaks(TextBoxAlarmPriority.Text)
-                    mAlarm(mId).Remarks = mParent.RemoveLineBreaks(TextBoxAlarmAny1.Text)
+                    mAlarm(mId).Priority = mParent.RemoveLineBreaks(TextBoxAlarmPriority.Text)
+                    mAlarm(mId).Any1 = mParent.RemoveLineBreaks(TextBoxAlarmAny1.Text)
                     ' On a duplicate name the dialog stays open and nothing is written back.
                     If IsDuplicateName(mId, GetAlarmName(), mUnique) Then
                         mParent.Searches.IsBusy = False
@@ -126,24 +126,24 @@ Public Class AlarmForm2
                         ' と同じ値があれば文字列を上書きする
                         For j As Integer = 0 To mParent.AlarmGrid.Rows.Count - 1
 
-                            ' Id is the text of cell 0 when loaded, so a row matches only while
+                            ' Name is the text of cell 0 when loaded, so a row matches only while
                             ' cell 0 still holds that same string.
-                            If Object.Equals(mParent.AlarmGrid.Rows(j).Cells(0).Value, mAlarm(i).Id) Then
+                            If Object.Equals(mParent.AlarmGrid.Rows(j).Cells(0).Value, mAlarm(i).Name) Then
 
                                 ' The date and status cells get the values recomputed from the
                                 ' picker date, cycle and status, not the stored Date and Status.
-                                alarm = mParent.DataService.ComputeNextAlarmDate(mAlarm(i).Priority, mAlarm(i).Owner, mAlarm(i).Status)
+                                alarm = mParent.DataService.ComputeNextAlarmDate(mAlarm(i).SetDate, mAlarm(i).Cycle, mAlarm(i).Status)
 
                                 ' Cells 0 to 7 must keep the layout read by SetAlarmList.
                                 mParent.AlarmGrid.Rows(j).Cells(0).Value = mUnique(i)
 
                                 mParent.AlarmGrid.Rows(j).Cells(1).Value = alarm.Date
-                                mParent.AlarmGrid.Rows(j).Cells(2).Value = mAlarm(i).Priority
-                                mParent.AlarmGrid.Rows(j).Cells(3).Value = mAlarm(i).Owner
+                                mParent.AlarmGrid.Rows(j).Cells(2).Value = mAlarm(i).SetDate
+                                mParent.AlarmGrid.Rows(j).Cells(3).Value = mAlarm(i).Cycle
                                 mParent.AlarmGrid.Rows(j).Cells(4).Value = alarm.Status
-                                mParent.AlarmGrid.Rows(j).Cells(5).Value = mAlarm(i).Category
-                                mParent.AlarmGrid.Rows(j).Cells(6).Value = mAlarm(i).Remarks
-                                mParent.AlarmGrid.Rows(j).Cells(7).Value = mAlarm(i).Detail
+                                mParent.AlarmGrid.Rows(j).Cells(5).Value = mAlarm(i).Priority
+                                mParent.AlarmGrid.Rows(j).Cells(6).Value = mAlarm(i).Any1
+                                mParent.AlarmGrid.Rows(j).Cells(7).Value = mAlarm(i).CompletedDate
 
                             End If
                         Next
@@ -152,19 +152,19 @@ Public Class AlarmForm2
                         ' と同じ値があれば文字列を上書きする
                         For j As Integer = 0 To mParent.DataGridViewAlarm.Rows.Count - 1
 
-                            If Object.Equals(mParent.DataGridViewAlarm.Rows(j).Cells(0).Value, mAlarm(i).Id) Then
+                            If Object.Equals(mParent.DataGridViewAlarm.Rows(j).Cells(0).Value, mAlarm(i).Name) Then
 
-                                alarm = mParent.DataService.ComputeNextAlarmDate(mAlarm(i).Priority, mAlarm(i).Owner, mAlarm(i).Status)
+                                alarm = mParent.DataService.ComputeNextAlarmDate(mAlarm(i).SetDate, mAlarm(i).Cycle, mAlarm(i).Status)
 
                                 mParent.DataGridViewAlarm.Rows(j).Cells(0).Value = mUnique(i)
 
                                 mParent.DataGridViewAlarm.Rows(j).Cells(1).Value = alarm.Date
-                                mParent.DataGridViewAlarm.Rows(j).Cells(2).Value = mAlarm(i).Priority
-                                mParent.DataGridViewAlarm.Rows(j).Cells(3).Value = mAlarm(i).Owner
+                                mParent.DataGridViewAlarm.Rows(j).Cells(2).Value = mAlarm(i).SetDate
+                                mParent.DataGridViewAlarm.Rows(j).Cells(3).Value = mAlarm(i).Cycle
                                 mParent.DataGridViewAlarm.Rows(j).Cells(4).Value = alarm.Status
-                                mParent.DataGridViewAlarm.Rows(j).Cells(5).Value = mAlarm(i).Category
-                                mParent.DataGridViewAlarm.Rows(j).Cells(6).Value = mAlarm(i).Remarks
-                                mParent.DataGridViewAlarm.Rows(j).Cells(7).Value = mAlarm(i).Detail
+                                mParent.DataGridViewAlarm.Rows(j).Cells(5).Value = mAlarm(i).Priority
+                                mParent.DataGridViewAlarm.Rows(j).Cells(6).Value = mAlarm(i).Any1
+                                mParent.DataGridViewAlarm.Rows(j).Cells(7).Value = mAlarm(i).CompletedDate
 
                             End If
                         Next
@@ -197,8 +197,8 @@ Public Class AlarmForm2
 
         Try
             mUnique(mId) = GetAlarmName()
-            mAlarm(mId).Category = mParent.RemoveLineBreaks(TextBoxAlarmPriority.Text)
-            mAlarm(mId).Remarks = mParent.RemoveLineBreaks(TextBoxAlarmAny1.Text)
+            mAlarm(mId).Priority = mParent.RemoveLineBreaks(TextBoxAlarmPriority.Text)
+            mAlarm(mId).Any1 = mParent.RemoveLineBreaks(TextBoxAlarmAny1.Text)
             ' A duplicate name keeps the user on the current page.
             If IsDuplicateName(mId, GetAlarmName(), mUnique) Then Return
             ' Paging stops at the first and last alarm rather than wrapping.
@@ -214,8 +214,8 @@ Public Class AlarmForm2
 
         Try
             mUnique(mId) = GetAlarmName()
-            mAlarm(mId).Category = mParent.RemoveLineBreaks(TextBoxAlarmPriority.Text)
-            mAlarm(mId).Remarks = mParent.RemoveLineBreaks(TextBoxAlarmAny1.Text)
+            mAlarm(mId).Priority = mParent.RemoveLineBreaks(TextBoxAlarmPriority.Text)
+            mAlarm(mId).Any1 = mParent.RemoveLineBreaks(TextBoxAlarmAny1.Text)
             If IsDuplicateName(mId, GetAlarmName(), mUnique) Then Return
             If mId < mAlarm.Count - 1 Then mId += 1
 
@@ -236,11 +236,11 @@ Public Class AlarmForm2
 
                 'タイトルを更新する。 
                 mUnique(mId) = GetAlarmName()
-                mAlarm(mId).Category = mParent.RemoveLineBreaks(TextBoxAlarmPriority.Text)
-                mAlarm(mId).Remarks = mParent.RemoveLineBreaks(TextBoxAlarmAny1.Text)
+                mAlarm(mId).Priority = mParent.RemoveLineBreaks(TextBoxAlarmPriority.Text)
+                mAlarm(mId).Any1 = mParent.RemoveLineBreaks(TextBoxAlarmAny1.Text)
                 ' ShowAlarm matches this exact text, so the cycle literals in both places must
                 ' stay the same.
-                mAlarm(mId).Owner = "一回限り"
+                mAlarm(mId).Cycle = "一回限り"
 
                 '画面表示を更新する
                 ShowAlarm(mId, mUnique, mAlarm)
@@ -261,9 +261,9 @@ Public Class AlarmForm2
 
                 'タイトルを更新する。
                 mUnique(mId) = GetAlarmName()
-                mAlarm(mId).Category = mParent.RemoveLineBreaks(TextBoxAlarmPriority.Text)
-                mAlarm(mId).Remarks = mParent.RemoveLineBreaks(TextBoxAlarmAny1.Text)
-                mAlarm(mId).Owner = "毎日"
+                mAlarm(mId).Priority = mParent.RemoveLineBreaks(TextBoxAlarmPriority.Text)
+                mAlarm(mId).Any1 = mParent.RemoveLineBreaks(TextBoxAlarmAny1.Text)
+                mAlarm(mId).Cycle = "毎日"
 
                 '画面表示を更新する
                 ShowAlarm(mId, mUnique, mAlarm)
@@ -283,9 +283,9 @@ Public Class AlarmForm2
 
                 'タイトルを更新する。
                 mUnique(mId) = GetAlarmName()
-                mAlarm(mId).Category = mParent.RemoveLineBreaks(TextBoxAlarmPriority.Text)
-                mAlarm(mId).Remarks = mParent.RemoveLineBreaks(TextBoxAlarmAny1.Text)
-                mAlarm(mId).Owner = "毎週"
+                mAlarm(mId).Priority = mParent.RemoveLineBreaks(TextBoxAlarmPriority.Text)
+                mAlarm(mId).Any1 = mParent.RemoveLineBreaks(TextBoxAlarmAny1.Text)
+                mAlarm(mId).Cycle = "毎週"
 
                 '画面表示を更新する
                 ShowAlarm(mId, mUnique, mAlarm)
@@ -306,9 +306,9 @@ Public Class AlarmForm2
 
                 'タイトルを更新する。
                 mUnique(mId) = GetAlarmName()
-                mAlarm(mId).Category = mParent.RemoveLineBreaks(TextBoxAlarmPriority.Text)
-                mAlarm(mId).Remarks = mParent.RemoveLineBreaks(TextBoxAlarmAny1.Text)
-                mAlarm(mId).Owner = "毎月"
+                mAlarm(mId).Priority = mParent.RemoveLineBreaks(TextBoxAlarmPriority.Text)
+                mAlarm(mId).Any1 = mParent.RemoveLineBreaks(TextBoxAlarmAny1.Text)
+                mAlarm(mId).Cycle = "毎月"
 
                 '画面表示を更新する
                 ShowAlarm(mId, mUnique, mAlarm)
@@ -329,9 +329,9 @@ Public Class AlarmForm2
 
                 'タイトルを更新する。
                 mUnique(mId) = GetAlarmName()
-                mAlarm(mId).Category = mParent.RemoveLineBreaks(TextBoxAlarmPriority.Text)
-                mAlarm(mId).Remarks = mParent.RemoveLineBreaks(TextBoxAlarmAny1.Text)
-                mAlarm(mId).Owner = "毎年"
+                mAlarm(mId).Priority = mParent.RemoveLineBreaks(TextBoxAlarmPriority.Text)
+                mAlarm(mId).Any1 = mParent.RemoveLineBreaks(TextBoxAlarmAny1.Text)
+                mAlarm(mId).Cycle = "毎年"
 
                 '画面表示を更新する
                 ShowAlarm(mId, mUnique, mAlarm)
@@ -351,7 +351,7 @@ Public Class AlarmForm2
             With mAlarm(mId)
                 ' Stored as a culture-dependent short date string; ShowAlarm reads it back with
                 ' DateTime.Parse under the same culture.
-                .Priority = DateTimePickerAlarm.Value.ToShortDateString
+                .SetDate = DateTimePickerAlarm.Value.ToShortDateString
             End With
 
         Catch ex As Exception
@@ -370,8 +370,8 @@ Public Class AlarmForm2
 
                 'ステータスを変更する。
                 mUnique(mId) = GetAlarmName()
-                mAlarm(mId).Category = mParent.RemoveLineBreaks(TextBoxAlarmPriority.Text)
-                mAlarm(mId).Remarks = mParent.RemoveLineBreaks(TextBoxAlarmAny1.Text)
+                mAlarm(mId).Priority = mParent.RemoveLineBreaks(TextBoxAlarmPriority.Text)
+                mAlarm(mId).Any1 = mParent.RemoveLineBreaks(TextBoxAlarmAny1.Text)
                 mAlarm(mId).Status = "未完了"
 
                 '画面表示を更新する
@@ -393,12 +393,12 @@ Public Class AlarmForm2
 
                 'ステータスを変更する。
                 mUnique(mId) = GetAlarmName()
-                mAlarm(mId).Category = mParent.RemoveLineBreaks(TextBoxAlarmPriority.Text)
-                mAlarm(mId).Remarks = mParent.RemoveLineBreaks(TextBoxAlarmAny1.Text)
+                mAlarm(mId).Priority = mParent.RemoveLineBreaks(TextBoxAlarmPriority.Text)
+                mAlarm(mId).Any1 = mParent.RemoveLineBreaks(TextBoxAlarmAny1.Text)
                 mAlarm(mId).Status = "完了"
                 With mAlarm(mId)
-                    ' Marking an alarm done stamps Detail with today's short date.
-                    .Detail = Now.ToShortDateString
+                    ' Marking an alarm done stamps CompletedDate with today's short date.
+                    .CompletedDate = Now.ToShortDateString
                 End With
 
                 '画面表示を更新する
@@ -420,8 +420,8 @@ Public Class AlarmForm2
 
                 'ステータスを変更する。
                 mUnique(mId) = GetAlarmName()
-                mAlarm(mId).Category = mParent.RemoveLineBreaks(TextBoxAlarmPriority.Text)
-                mAlarm(mId).Remarks = mParent.RemoveLineBreaks(TextBoxAlarmAny1.Text)
+                mAlarm(mId).Priority = mParent.RemoveLineBreaks(TextBoxAlarmPriority.Text)
+                mAlarm(mId).Any1 = mParent.RemoveLineBreaks(TextBoxAlarmAny1.Text)
                 mAlarm(mId).Status = "無効"
 
                 '画面表示を更新する
@@ -489,16 +489,16 @@ Public Class AlarmForm2
                 ' Cells 1, 3 and 4 decide whether a row is due. An empty cell makes ToString
                 ' throw, which ends the loop and leaves the remaining slots unset.
                 If mParent.DataService.IsAlarmDue(grid.Rows(i).Cells(1).Value.ToString(), grid.Rows(i).Cells(3).Value.ToString(), grid.Rows(i).Cells(4).Value.ToString()) Then
-                    ' The name doubles as the Id used to find the row again on close.
+                    ' Name keeps the loaded name, which finds the row again on close.
                     unique(index) = grid.Rows(i).Cells(0).Value.ToString()
-                    alarm(index).Id = grid.Rows(i).Cells(0).Value.ToString()
+                    alarm(index).Name = grid.Rows(i).Cells(0).Value.ToString()
                     alarm(index).Date = grid.Rows(i).Cells(1).Value.ToString()
-                    alarm(index).Priority = grid.Rows(i).Cells(2).Value.ToString()
-                    alarm(index).Owner = grid.Rows(i).Cells(3).Value.ToString()
+                    alarm(index).SetDate = grid.Rows(i).Cells(2).Value.ToString()
+                    alarm(index).Cycle = grid.Rows(i).Cells(3).Value.ToString()
                     alarm(index).Status = grid.Rows(i).Cells(4).Value.ToString()
-                    alarm(index).Category = grid.Rows(i).Cells(5).Value.ToString()
-                    alarm(index).Remarks = grid.Rows(i).Cells(6).Value.ToString()
-                    alarm(index).Detail = grid.Rows(i).Cells(7).Value.ToString()
+                    alarm(index).Priority = grid.Rows(i).Cells(5).Value.ToString()
+                    alarm(index).Any1 = grid.Rows(i).Cells(6).Value.ToString()
+                    alarm(index).CompletedDate = grid.Rows(i).Cells(7).Value.ToString()
                     index += 1
                 End If
             Next
@@ -515,8 +515,8 @@ Public Class AlarmForm2
             ' The name, priority and person are set before the radio buttons, because checking a
             ' radio fires its handler, which reads them back from the text boxes.
             TextBoxAlarmName.Text = unique(id)
-            TextBoxAlarmPriority.Text = alarm(id).Category
-            TextBoxAlarmAny1.Text = alarm(id).Remarks
+            TextBoxAlarmPriority.Text = alarm(id).Priority
+            TextBoxAlarmAny1.Text = alarm(id).Any1
 
             'ステータス
             Select Case alarm(id).Status
@@ -529,7 +529,7 @@ Public Class AlarmForm2
             End Select
 
             '繰り返し
-            Select Case alarm(id).Owner
+            Select Case alarm(id).Cycle
                 Case "一回限り"
                     RadioButtonAlarmCycleOnce.Checked = True
                 Case "毎日"
@@ -546,7 +546,7 @@ Public Class AlarmForm2
 
             ' If the stored text does not parse, the exception ends this method here, and the
             ' remaining fields and paging buttons keep the previous page's values.
-            DateTimePickerAlarm.Value = DateTime.Parse(alarm(id).Priority)
+            DateTimePickerAlarm.Value = DateTime.Parse(alarm(id).SetDate)
             TextBoxAlarmDate.Text = alarm(id).Date
 
             '前へ・次へボタンの有効無効
@@ -568,7 +568,7 @@ Public Class AlarmForm2
     Private Sub SetCycleRadioButton(id As Integer)
 
         Try
-            Select Case mAlarm(id).Owner
+            Select Case mAlarm(id).Cycle
                 Case "一回限り"
                     RadioButtonAlarmCycleOnce.Checked = True
                 Case "毎日"
@@ -641,7 +641,7 @@ Public Class AlarmForm2
             ' The alarms that are not due are checked in the owner's full list; a row that holds a
             ' due alarm's loaded name is one of this dialog's own and was checked above.
             For Each row As DataGridViewRow In mParent.AlarmGrid.Rows
-                If Object.Equals(row.Cells(0).Value, name) AndAlso Not mAlarm.Any(Function(alarm) Object.Equals(alarm.Id, name)) Then result = True
+                If Object.Equals(row.Cells(0).Value, name) AndAlso Not mAlarm.Any(Function(alarm) Object.Equals(alarm.Name, name)) Then result = True
             Next
         Catch ex As Exception
         End Try

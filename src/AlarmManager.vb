@@ -2,7 +2,7 @@ Imports System.Net
 
 ''' <summary>
 ''' Text encoding and decoding here go through the My.Forms.AlarmForm default instance, while
-''' RecordFactory is taken from ownerForm.
+''' Formatter is taken from ownerForm.
 ''' </summary>
 Public Class AlarmManager
     ''' <summary>
@@ -47,9 +47,9 @@ Public Class AlarmManager
     Friend Sub InitRuntimeState(ByRef state As AppState)
         Dim crand As New Random
         Try
-            state.IsEnabled = True
+            state.IsLoading = True
 
-            state.IsModified = False
+            state.IsProcessing = False
 
             state.IsBusy = False
             state.IsLocked = False
@@ -61,7 +61,7 @@ Public Class AlarmManager
             state.IsTopmost = False
             state.SearchText = ""
             state.IsSilent = False
-            state.ErrorCode = AlarmForm.GridHeightUnregistered
+            state.GridBaseHeight = AlarmForm.GridHeightUnregistered
             state.Token = ""
             ' ランダムなバイト配列を作成する
             ReDim state.Nonce(crand.Next(0, 5))
@@ -201,7 +201,7 @@ Public Class AlarmManager
         Dim settingsVersion As Integer = 0
 
         Try
-            Dim formatter As SettingsFormatter = Me.ownerForm.RecordFactory
+            Dim formatter As SettingsFormatter = Me.ownerForm.Formatter
 
             ' Keys take the form "TYPE,Name", and ParseSettings matches only the Name part, so a
             ' new key needs a matching Case there. Dictionary.Add throws on a repeated key, which
@@ -272,7 +272,7 @@ Public Class AlarmManager
             ' デフォルト値を設定する
             InitDefaultSettings(settings)
 
-            Dim formatter As SettingsFormatter = Me.ownerForm.RecordFactory
+            Dim formatter As SettingsFormatter = Me.ownerForm.Formatter
             Dim decoded As String
             For Each p As KeyValuePair(Of String, String) In settingsMap
                 Dim key As String = p.Key ' イテレータ回るたびに新しく宣言する
@@ -1467,8 +1467,8 @@ Public Class AlarmManager
     End Structure
 
     Friend Structure AppState
-        Public IsEnabled As Boolean
-        Public IsModified As Boolean
+        Public IsLoading As Boolean
+        Public IsProcessing As Boolean
         Public IsBusy As Boolean
         Public IsLocked As Boolean
         Public SearchTerms As String()
@@ -1476,7 +1476,7 @@ Public Class AlarmManager
         Public IsTopmost As Boolean
         Public SearchText As String
         Public IsSilent As Boolean
-        Public ErrorCode As Integer
+        Public GridBaseHeight As Integer
         Public Token As String
         Public Nonce As Byte()
         Public EnvFilePath As String
@@ -1502,14 +1502,14 @@ Public Class AlarmManager
     End Structure
 
     Friend Structure AlarmRecord
-        Public Id As String
+        Public Name As String
         Public [Date] As String
-        Public Priority As String
-        Public Owner As String
+        Public SetDate As String
+        Public Cycle As String
         Public Status As String
-        Public Category As String
-        Public Remarks As String
-        Public Detail As String
+        Public Priority As String
+        Public Any1 As String
+        Public CompletedDate As String
     End Structure
 
     Friend Enum WindowMode As Integer

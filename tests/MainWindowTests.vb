@@ -85,7 +85,7 @@ Public Class MainWindowTests
             Assert.True(form.RadioButtonAlarmStatusDisable.Checked)
             Assert.Equal("1", form.TextBoxAlarmPriority.Text)
             Assert.Equal("Ito", form.TextBoxAlarmAny1.Text)
-            Assert.Equal("first", form.Input.Id)
+            Assert.Equal("first", form.Input.Name)
             Assert.True(form.ButtonAlarmUpdate.Enabled)
             Assert.True(form.ButtonAlarmDelete.Enabled)
         End Using
@@ -113,7 +113,7 @@ Public Class MainWindowTests
             Assert.Equal({"b", "c"}, Session.Names(form.AlarmGrid))
 
             form.DataGridViewAlarm.CurrentCell = form.DataGridViewAlarm(0, 1)
-            form.Input.Id = "not shown"
+            form.Input.Name = "not shown"
             run.Messages.Clear()
             form.ButtonAlarmUpdate.PerformClick()
             Assert.Equal(run.Texts(205), run.Messages)
