@@ -39,7 +39,7 @@ Partial Public Class AlarmForm
 
         End Try
     End Sub
-    Private Sub RemoveAlarmRows(ByVal argStrAlarmName As String)
+    Private Sub RemoveAlarmRows(ByVal argStatus As String)
         Try
             Me.DataGridViewAlarm.ClearSelection()
 
@@ -49,7 +49,7 @@ Partial Public Class AlarmForm
             While i < Me.AlarmGrid.Rows.Count
                 ' Rows are matched on column 4, which is the status column in the order
                 ' BuildColumns creates.
-                If String.Equals(Me.AlarmGrid.Rows(i).Cells(4).Value.ToString, argStrAlarmName) Then
+                If String.Equals(Me.AlarmGrid.Rows(i).Cells(4).Value.ToString, argStatus) Then
                     Me.AlarmGrid.Rows.RemoveAt(i)
                     ' Step back one so the row that shifts into index i after RemoveAt is still
                     ' checked. Without this, the second of two adjacent matching rows would be
@@ -63,7 +63,7 @@ Partial Public Class AlarmForm
             '絞り込み表示中のアラームの中で選択中のアラーム項目を消す
             i = 0
             While i < Me.DataGridViewAlarm.Rows.Count
-                If String.Equals(Me.DataGridViewAlarm.Rows(i).Cells(4).Value.ToString, argStrAlarmName) Then
+                If String.Equals(Me.DataGridViewAlarm.Rows(i).Cells(4).Value.ToString, argStatus) Then
                     Me.DataGridViewAlarm.Rows.RemoveAt(i)
                     i -= 1
                 Else
@@ -85,7 +85,7 @@ Partial Public Class AlarmForm
         End Try
     End Sub
 
-    Private Sub CopyRowsToBackup()
+    Private Sub CopyRowsToWorkGrid()
         Try
             '作業用のグリッドをクリアする
             Me.AlarmGrid.Rows.Clear()
@@ -269,9 +269,9 @@ Partial Public Class AlarmForm
                 .Resizable = DataGridViewTriState.[False]
                 .Width = 728
                 If argIsWorkGrid Then
-                    Me.AlarmGrid.Columns.Add(CType(column, DataGridViewColumn))
+                    Me.AlarmGrid.Columns.Add(column)
                 Else
-                    Me.DataGridViewAlarm.Columns.Add(CType(column, DataGridViewColumn))
+                    Me.DataGridViewAlarm.Columns.Add(column)
                 End If
             End With
 
@@ -285,9 +285,9 @@ Partial Public Class AlarmForm
                 .Resizable = DataGridViewTriState.[False]
                 .Width = 120
                 If argIsWorkGrid Then
-                    Me.AlarmGrid.Columns.Add(CType(column, DataGridViewColumn))
+                    Me.AlarmGrid.Columns.Add(column)
                 Else
-                    Me.DataGridViewAlarm.Columns.Add(CType(column, DataGridViewColumn))
+                    Me.DataGridViewAlarm.Columns.Add(column)
                 End If
             End With
 
@@ -301,9 +301,9 @@ Partial Public Class AlarmForm
                 .Resizable = DataGridViewTriState.[False]
                 .Width = 120
                 If argIsWorkGrid Then
-                    Me.AlarmGrid.Columns.Add(CType(column, DataGridViewColumn))
+                    Me.AlarmGrid.Columns.Add(column)
                 Else
-                    Me.DataGridViewAlarm.Columns.Add(CType(column, DataGridViewColumn))
+                    Me.DataGridViewAlarm.Columns.Add(column)
                 End If
             End With
 
@@ -316,9 +316,9 @@ Partial Public Class AlarmForm
                 .ReadOnly = True
                 .Resizable = DataGridViewTriState.[False]
                 If argIsWorkGrid Then
-                    Me.AlarmGrid.Columns.Add(CType(column, DataGridViewColumn))
+                    Me.AlarmGrid.Columns.Add(column)
                 Else
-                    Me.DataGridViewAlarm.Columns.Add(CType(column, DataGridViewColumn))
+                    Me.DataGridViewAlarm.Columns.Add(column)
                 End If
 
             End With
@@ -332,9 +332,9 @@ Partial Public Class AlarmForm
                 .ReadOnly = True
                 .Resizable = DataGridViewTriState.[False]
                 If argIsWorkGrid Then
-                    Me.AlarmGrid.Columns.Add(CType(column, DataGridViewColumn))
+                    Me.AlarmGrid.Columns.Add(column)
                 Else
-                    Me.DataGridViewAlarm.Columns.Add(CType(column, DataGridViewColumn))
+                    Me.DataGridViewAlarm.Columns.Add(column)
                 End If
             End With
             column = New DataGridViewTextBoxColumn
@@ -346,9 +346,9 @@ Partial Public Class AlarmForm
                 .ReadOnly = True
                 .Resizable = DataGridViewTriState.[False]
                 If argIsWorkGrid Then
-                    Me.AlarmGrid.Columns.Add(CType(column, DataGridViewColumn))
+                    Me.AlarmGrid.Columns.Add(column)
                 Else
-                    Me.DataGridViewAlarm.Columns.Add(CType(column, DataGridViewColumn))
+                    Me.DataGridViewAlarm.Columns.Add(column)
                 End If
             End With
             column = New DataGridViewTextBoxColumn
@@ -362,9 +362,9 @@ Partial Public Class AlarmForm
                 .ReadOnly = True
                 .Resizable = DataGridViewTriState.[False]
                 If argIsWorkGrid Then
-                    Me.AlarmGrid.Columns.Add(CType(column, DataGridViewColumn))
+                    Me.AlarmGrid.Columns.Add(column)
                 Else
-                    Me.DataGridViewAlarm.Columns.Add(CType(column, DataGridViewColumn))
+                    Me.DataGridViewAlarm.Columns.Add(column)
                 End If
             End With
             column = New DataGridViewTextBoxColumn
@@ -377,9 +377,9 @@ Partial Public Class AlarmForm
                 .Resizable = DataGridViewTriState.[False]
                 .Width = 120
                 If argIsWorkGrid Then
-                    Me.AlarmGrid.Columns.Add(CType(column, DataGridViewColumn))
+                    Me.AlarmGrid.Columns.Add(column)
                 Else
-                    Me.DataGridViewAlarm.Columns.Add(CType(column, DataGridViewColumn))
+                    Me.DataGridViewAlarm.Columns.Add(column)
                 End If
             End With
         Catch ex As Exception

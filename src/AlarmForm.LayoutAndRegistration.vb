@@ -59,7 +59,7 @@ Partial Class AlarmForm
     '設定タブ（全体）
     '#######################################################################             
 
-    Private Sub OnPlaceholderClick(sender As Object, e As EventArgs) Handles DateTimePickerCompletedDate.ValueChanged
+    Private Sub OnCompletedDateChanged(sender As Object, e As EventArgs) Handles DateTimePickerCompletedDate.ValueChanged
 
         Try
 

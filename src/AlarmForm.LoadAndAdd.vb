@@ -91,7 +91,7 @@ Partial Public Class AlarmForm
                 strBuffer = sr.ReadToEnd()
                 sr.Close()
                 DataService.FillGridFromText(DataGridViewAlarm, Messages.DecodeText(strBuffer), Searches)
-                CopyRowsToBackup()
+                CopyRowsToWorkGrid()
 
                 ' With the filter flag on, the checkbox handler is called directly with Nothing
                 ' arguments, so it must not rely on sender or e.
@@ -166,7 +166,7 @@ Partial Public Class AlarmForm
 
     End Sub
 
-    Private Sub ReloadAlarms(sender As Object, e As EventArgs) Handles ButtonInputReset.Click
+    Private Sub OnInputResetClick(sender As Object, e As EventArgs) Handles ButtonInputReset.Click
         Try
             ResetAlarmForm()
             UpdateCounts()

@@ -41,7 +41,7 @@ Partial Public Class AlarmForm
       If RadioButtonSound1.Checked Then
         Options.AlarmSoundId = 1
         If Not Searches.IsLoading Then
-          DataService.playSound(Options.AlarmSoundId)
+          DataService.PlaySound(Options.AlarmSoundId)
         End If
       End If
 
@@ -55,7 +55,7 @@ Partial Public Class AlarmForm
       If RadioButtonSound2.Checked Then
         Options.AlarmSoundId = 2
         If Not Searches.IsLoading Then
-          DataService.playSound(Options.AlarmSoundId)
+          DataService.PlaySound(Options.AlarmSoundId)
         End If
       End If
 
@@ -69,7 +69,7 @@ Partial Public Class AlarmForm
       If RadioButtonSound3.Checked Then
         Options.AlarmSoundId = 3
         If Not Searches.IsLoading Then
-          DataService.playSound(Options.AlarmSoundId)
+          DataService.PlaySound(Options.AlarmSoundId)
         End If
       End If
 
@@ -83,7 +83,7 @@ Partial Public Class AlarmForm
       If RadioButtonSound4.Checked Then
         Options.AlarmSoundId = 4
         If Not Searches.IsLoading Then
-          DataService.playSound(Options.AlarmSoundId)
+          DataService.PlaySound(Options.AlarmSoundId)
         End If
       End If
 
@@ -93,7 +93,7 @@ Partial Public Class AlarmForm
   End Sub
 
 
-  Private Sub OpenAlarmSettings(sender As Object, e As EventArgs) Handles ButtonStartUpBoot.Click
+  Private Sub OpenReminder(sender As Object, e As EventArgs) Handles ButtonStartUpBoot.Click
     Try
       ReminderForm = New AlarmForm2()
       ' 任意のタイミングでフォームを表示します。 
@@ -106,7 +106,7 @@ Partial Public Class AlarmForm
 
   '********************************************************
   ' 汎用検索タブ ：テキスト
-  Private Sub AnyColumnFilterChanged(sender As Object, e As EventArgs) Handles TextBoxColumnAny1.TextChanged
+  Private Sub ColumnAny1NameChanged(sender As Object, e As EventArgs) Handles TextBoxColumnAny1.TextChanged
     Try
       ' Line breaks are removed before the text is stored in the settings.
       Options.ColumnAny1Name = RemoveLineBreaks(TextBoxColumnAny1.Text)
@@ -445,7 +445,7 @@ Partial Public Class AlarmForm
 
   End Sub
 
-  Private Sub OpenInfoDialog(sender As Object, e As EventArgs) Handles ButtonOutPutCSV.Click
+  Private Sub OpenCsvExportDialog(sender As Object, e As EventArgs) Handles ButtonOutPutCSV.Click
     Try
 
       CsvExportDialog = New AlarmCsvExportForm()

@@ -53,9 +53,9 @@ Partial Public Class AlarmForm
                         Dim nextAlarm As AlarmManager.DateStatusPair
                         ' Cell layout is 0 name, 1 next date, 2 base date, 3 cycle, 4 status, 5
                         ' priority, 6 Any1, 7 completed date.
-                        nextAlarm = DataService.ComputeNextAlarmDate(CStr(DateTimePickerAlarm.Value.ToShortDateString()), GetCycleSelection(), GetStatusSelection())
+                        nextAlarm = DataService.ComputeNextAlarmDate(DateTimePickerAlarm.Value.ToShortDateString(), GetCycleSelection(), GetStatusSelection())
                         AlarmGrid.Rows(i1).Cells(1).Value = nextAlarm.Date
-                        AlarmGrid.Rows(i1).Cells(2).Value = CStr(DateTimePickerAlarm.Value.ToShortDateString())
+                        AlarmGrid.Rows(i1).Cells(2).Value = DateTimePickerAlarm.Value.ToShortDateString()
                         AlarmGrid.Rows(i1).Cells(3).Value = GetCycleSelection()
 
                         AlarmGrid.Rows(i1).Cells(4).Value = nextAlarm.Status
@@ -75,9 +75,9 @@ Partial Public Class AlarmForm
                         DataGridViewAlarm.Rows(i2).Cells(0).Value = GetAlarmNameOrDefault()
                         '03.10.2019
                         Dim nextAlarm As AlarmManager.DateStatusPair
-                        nextAlarm = DataService.ComputeNextAlarmDate(CStr(DateTimePickerAlarm.Value.ToShortDateString()), GetCycleSelection(), GetStatusSelection())
+                        nextAlarm = DataService.ComputeNextAlarmDate(DateTimePickerAlarm.Value.ToShortDateString(), GetCycleSelection(), GetStatusSelection())
                         DataGridViewAlarm.Rows(i2).Cells(1).Value = nextAlarm.Date
-                        DataGridViewAlarm.Rows(i2).Cells(2).Value = CStr(DateTimePickerAlarm.Value.ToShortDateString())
+                        DataGridViewAlarm.Rows(i2).Cells(2).Value = DateTimePickerAlarm.Value.ToShortDateString()
                         DataGridViewAlarm.Rows(i2).Cells(3).Value = GetCycleSelection()
 
                         DataGridViewAlarm.Rows(i2).Cells(4).Value = nextAlarm.Status
