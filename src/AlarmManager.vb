@@ -456,20 +456,20 @@ Public Class AlarmManager
             ' Nothing included, is treated as one-time (1).
             Select Case frequency
                 Case RecurrenceLabels.OneTimeLabel
-                    code = 1
+                    code = RecurrenceCode.OneTime
                 Case RecurrenceLabels.DailyLabel
-                    code = 2
+                    code = RecurrenceCode.Daily
                 Case RecurrenceLabels.WeeklyLabel
-                    code = 3
+                    code = RecurrenceCode.Weekly
                 Case RecurrenceLabels.MonthlyLabel
-                    code = 4
+                    code = RecurrenceCode.Monthly
                 Case RecurrenceLabels.YearlyLabel
-                    code = 5
+                    code = RecurrenceCode.Yearly
                 Case RecurrenceLabels.CustomLabel
-                    code = 6
+                    code = RecurrenceCode.Custom
                 Case Else
                     'ありえない状態ではあるが、エラーで返すより選択されていない状態にして、エラーを適宜検知できる方が良い
-                    code = 1
+                    code = RecurrenceCode.OneTime
             End Select
         Catch ex As Exception
         End Try
@@ -635,19 +635,19 @@ Public Class AlarmManager
                     '繰り返し一年であれば変動した翌年が繰り返しである
                     If baseDate - Now.Date < New TimeSpan(0, 0, 0, 0) Then
                         Select Case GetRecurrenceCode(frequency)
-                            Case 2
+                            Case RecurrenceCode.Daily
                                 If baseDate - Now.Date <= New TimeSpan(-1, 0, 0, 0) Then
                                     IsAlarmDue = True
                                 End If
-                            Case 3
+                            Case RecurrenceCode.Weekly
                                 If baseDate - Now.Date <= New TimeSpan(-7, 0, 0, 0) Then
                                     IsAlarmDue = True
                                 End If
-                            Case 4
+                            Case RecurrenceCode.Monthly
                                 If baseDate <= Now.Date.AddMonths(-1) Then
                                     IsAlarmDue = True
                                 End If
-                            Case 5
+                            Case RecurrenceCode.Yearly
                                 If baseDate <= Now.Date.AddYears(-1) Then
                                     IsAlarmDue = True
                                 End If
@@ -689,24 +689,24 @@ Public Class AlarmManager
 
             If GetStatusCode(status) = 1 Then
                 Select Case GetRecurrenceCode(frequency)
-                    Case 2
+                    Case RecurrenceCode.Daily
                         ' （１）「設定日付」が、現時点日付以降であれば、当該「設定日付」を選択する。
                         ' （２）「設定日付」が、現時点日付より前であれば、現時点日付を境に大きい「設定日付」となる最小の「設定日付」を求める。
                         Do While nextDate - Now.Date < New TimeSpan(-1, 0, 0, 0)
                             nextDate = nextDate.AddDays(1)
                         Loop
-                    Case 3
+                    Case RecurrenceCode.Weekly
                         Do While nextDate - Now.Date < New TimeSpan(-7, 0, 0, 0)
                             nextDate = nextDate.AddDays(7)
                         Loop
-                    Case 4
+                    Case RecurrenceCode.Monthly
                         ' This stops once the date falls within the last month. AddMonths clamps
                         ' to the last day of a shorter month, and later steps keep that smaller
                         ' day, so a 31st can become a 30th and stay there.
                         Do While nextDate < Now.Date.AddMonths(-1)
                             nextDate = nextDate.AddMonths(1)
                         Loop
-                    Case 5
+                    Case RecurrenceCode.Yearly
                         ' This stops once the date falls within the last year. A February 29 moved
                         ' by AddYears becomes February 28 and keeps that day afterwards.
                         Do While nextDate < Now.Date.AddYears(-1)
@@ -718,7 +718,7 @@ Public Class AlarmManager
 
             If GetStatusCode(status) = 2 Then
                 Select Case GetRecurrenceCode(frequency)
-                    Case 2
+                    Case RecurrenceCode.Daily
                         ' A completed alarm whose date is still in the future moves one cycle
                         ' first. The loop then pushes it strictly past today. Daily set today or 3
                         ' days ago gives tomorrow, daily set tomorrow gives the day after, and
@@ -729,21 +729,21 @@ Public Class AlarmManager
                         Do While nextDate - Now.Date <= New TimeSpan(0, 0, 0, 0)
                             nextDate = nextDate.AddDays(1)
                         Loop
-                    Case 3
+                    Case RecurrenceCode.Weekly
                         If nextDate - Now.Date > New TimeSpan(0, 0, 0, 0) Then
                             nextDate = nextDate.AddDays(7)
                         End If
                         Do While nextDate - Now.Date <= New TimeSpan(0, 0, 0, 0)
                             nextDate = nextDate.AddDays(7)
                         Loop
-                    Case 4
+                    Case RecurrenceCode.Monthly
                         If nextDate - Now.Date > New TimeSpan(0, 0, 0, 0) Then
                             nextDate = nextDate.AddMonths(1)
                         End If
                         Do While nextDate <= Now.Date
                             nextDate = nextDate.AddMonths(1)
                         Loop
-                    Case 5
+                    Case RecurrenceCode.Yearly
                         If nextDate - Now.Date > New TimeSpan(0, 0, 0, 0) Then
                             nextDate = nextDate.AddYears(1)
                         End If
@@ -755,10 +755,10 @@ Public Class AlarmManager
             End If
 
             Select Case GetRecurrenceCode(frequency)
-                Case 1
+                Case RecurrenceCode.OneTime
                     result.Date = alarmDate
                     result.Status = status
-                Case 2, 3, 4, 5
+                Case RecurrenceCode.Daily, RecurrenceCode.Weekly, RecurrenceCode.Monthly, RecurrenceCode.Yearly
                     ' For codes 2 to 5 the date is rewritten with ToShortDateString even if it did
                     ' not move, so its format follows the current culture.
                     result.Date = nextDate.ToShortDateString()
