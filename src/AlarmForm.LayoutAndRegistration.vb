@@ -450,7 +450,7 @@ Partial Class AlarmForm
                 ' The filter branches do not rebuild from AlarmGrid; they only remove rows from
                 ' what is shown now. Every word must be contained (case-sensitive), so the words
                 ' narrow the list together.
-                If Searches.GB_MultiWordFilter Then
+                If Searches.IsMultiWordFilter Then
 
                     For k = 0 To Searches.SearchTerms.Length - 2
 
@@ -596,11 +596,7 @@ Partial Class AlarmForm
             ' and the buttons unchanged.
             DateTimePickerAlarm.Value = Date.Parse(DataGridViewAlarm.Rows(row).Cells(2).Value.ToString())
 
-            Dim radioButtonText1 As String
-
-            radioButtonText1 = DataGridViewAlarm.Rows(row).Cells(3).Value.ToString()
-
-            Select Case radioButtonText1
+            Select Case DataGridViewAlarm.Rows(row).Cells(3).Value.ToString()
                 Case "一回限り"
                     RadioButtonAlarmCycleOnce.Checked = True
                 Case "毎日"
@@ -618,11 +614,7 @@ Partial Class AlarmForm
                     RadioButtonAlarmCycleOnce.Checked = True
             End Select
 
-            Dim radioButtonText2 As String
-
-            radioButtonText2 = DataGridViewAlarm.Rows(row).Cells(4).Value.ToString()
-
-            Select Case radioButtonText2
+            Select Case DataGridViewAlarm.Rows(row).Cells(4).Value.ToString()
                 Case "未完了"
                     RadioButtonAlarmStatusEnable.Checked = True
                 Case "完了"

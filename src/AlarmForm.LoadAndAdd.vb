@@ -21,7 +21,7 @@ Partial Public Class AlarmForm
             Messages = New MessageNotifier(Me)
             Formatter = New SettingsFormatter()
             DataService = New AlarmManager(Me)
-            Dim ncnt As Integer = 0
+            Dim dueCount As Integer = 0
             Dim splitRecord As String() = New String(0) {}
             ' This grid is never placed on the form. The duplicate check, the row limit, the due
             ' count and the sort mirror all use it, while DataGridViewAlarm is the grid the user
@@ -131,9 +131,7 @@ Partial Public Class AlarmForm
             ' lets later selections load rows into the editor.
             Searches.IsLoading = False
 
-            ncnt = 0
-
-            ncnt = DataService.CountDueAlarms(AlarmGrid)
+            dueCount = DataService.CountDueAlarms(AlarmGrid)
 
 
             Dim prms As String() = System.Environment.GetCommandLineArgs()
@@ -143,7 +141,7 @@ Partial Public Class AlarmForm
             ' when alarms are due.
             If prms.Count() > 1 Then
 
-                If ncnt > 0 Then
+                If dueCount > 0 Then
                     ReminderForm = New AlarmForm2
                     ReminderForm.ShowDialog(Me)
                 End If
@@ -152,8 +150,8 @@ Partial Public Class AlarmForm
 
             Else
 
-                If ncnt > 0 Then
-                    MessageBox.Show("本日" & ncnt & "件のアラームが鳴動します。", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                If dueCount > 0 Then
+                    MessageBox.Show("本日" & dueCount & "件のアラームが鳴動します。", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
             End If
 

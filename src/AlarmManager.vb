@@ -198,7 +198,6 @@ Public Class AlarmManager
     Friend Function BuildSettingsMap(settings As AppSettings) As Dictionary(Of String, String)
         '戻り値
         Dim map As New Dictionary(Of String, String)()
-        Dim settingsVersion As Integer = 0
 
         Try
             Dim formatter As SettingsFormatter = Me.ownerForm.Formatter
@@ -1488,7 +1487,7 @@ Public Class AlarmManager
         Public NoAlarmListUpdate As Boolean
         Public IsDeleting As Boolean
         Public IsCombinedSearch As Boolean
-        Public GB_MultiWordFilter As Boolean
+        Public IsMultiWordFilter As Boolean
         Public FilterReloadEnable As Boolean
         Public FilterCommitFailure As Boolean
     End Structure
