@@ -247,7 +247,7 @@ Partial Public Class AlarmForm
         Dim newrow1 As DataGridViewRow
         Dim newrow2 As DataGridViewRow
 
-        Dim listsubitems As String = ""
+        Dim alarmName As String = ""
         ' Update and Delete are re-enabled only after a successful insert. The Finally block
         ' restores the other controls, so a duplicate name or a full list leaves Update and Delete
         ' disabled.
@@ -272,18 +272,18 @@ Partial Public Class AlarmForm
                 Exit Sub
             End If
 
-            listsubitems = GetAlarmNameOrDefault()
+            alarmName = GetAlarmNameOrDefault()
 
             newrow1 = New DataGridViewRow()
             Dim cell As New DataGridViewTextBoxCell
-            cell.Value = listsubitems
+            cell.Value = alarmName
             newrow1.Cells.Add(cell)
 
             cell = New DataGridViewTextBoxCell
             ' Cells are appended in this order: name, computed date, picker date, cycle, computed
             ' status, priority, Any1 text, completed date.
-            Dim result2 = DataService.ComputeNextAlarmDate(DateTimePickerAlarm.Value.ToShortDateString(), GetCycleSelection(), GetStatusSelection())
-            cell.Value = result2.Date
+            Dim nextAlarm = DataService.ComputeNextAlarmDate(DateTimePickerAlarm.Value.ToShortDateString(), GetCycleSelection(), GetStatusSelection())
+            cell.Value = nextAlarm.Date
             newrow1.Cells.Add(cell)
 
             cell = New DataGridViewTextBoxCell
@@ -295,7 +295,7 @@ Partial Public Class AlarmForm
             newrow1.Cells.Add(cell)
 
             cell = New DataGridViewTextBoxCell
-            cell.Value = result2.Status
+            cell.Value = nextAlarm.Status
             newrow1.Cells.Add(cell)
 
             cell = New DataGridViewTextBoxCell
@@ -314,12 +314,12 @@ Partial Public Class AlarmForm
 
             newrow2 = New DataGridViewRow()
             cell = New DataGridViewTextBoxCell
-            cell.Value = listsubitems
+            cell.Value = alarmName
             newrow2.Cells.Add(cell)
 
             cell = New DataGridViewTextBoxCell
-            result2 = DataService.ComputeNextAlarmDate(DateTimePickerAlarm.Value.ToShortDateString(), GetCycleSelection(), GetStatusSelection())
-            cell.Value = result2.Date
+            nextAlarm = DataService.ComputeNextAlarmDate(DateTimePickerAlarm.Value.ToShortDateString(), GetCycleSelection(), GetStatusSelection())
+            cell.Value = nextAlarm.Date
             newrow2.Cells.Add(cell)
 
             cell = New DataGridViewTextBoxCell
@@ -331,7 +331,7 @@ Partial Public Class AlarmForm
             newrow2.Cells.Add(cell)
 
             cell = New DataGridViewTextBoxCell
-            cell.Value = result2.Status
+            cell.Value = nextAlarm.Status
             newrow2.Cells.Add(cell)
 
             cell = New DataGridViewTextBoxCell

@@ -289,13 +289,13 @@ Partial Public Class AlarmForm
 
               ' The old entries are copied before SearchTerms is reset to a single empty slot, so
               ' the loop below reads the previous history.
-              Dim ttt(Searches.SearchTerms.Length - 1) As String
-              ttt = Searches.SearchTerms.Clone()
+              Dim previousTerms(Searches.SearchTerms.Length - 1) As String
+              previousTerms = Searches.SearchTerms.Clone()
               Searches.SearchTerms = New String(0) {}
-              If Not String.IsNullOrEmpty(ttt(0)) Then
-                For iLoop = 0 To ttt.Length - 1
+              If Not String.IsNullOrEmpty(previousTerms(0)) Then
+                For iLoop = 0 To previousTerms.Length - 1
                   ' Replay stops at the first empty entry.
-                  If String.IsNullOrEmpty(ttt(iLoop)) Then
+                  If String.IsNullOrEmpty(previousTerms(iLoop)) Then
                     Exit For
                   End If
                   ' iLoop runs from 0 to MaxSearchTerms, so at most MaxSearchTerms + 1
@@ -303,7 +303,7 @@ Partial Public Class AlarmForm
                   If iLoop > MaxSearchTerms Then
                     Exit For
                   End If
-                  Me.TextBoxAlarmNameSearch.Text = ttt(iLoop)
+                  Me.TextBoxAlarmNameSearch.Text = previousTerms(iLoop)
                   Me.ButtonAlarmNameSearch_Click(Nothing, Nothing)
                 Next
               End If
@@ -479,17 +479,17 @@ Partial Public Class AlarmForm
       ' {"a", "b", ""} the result is "a", QuotedTabSeparator, "b".
       If Searches.SearchTerms.Length > 1 Then
         ' 検索履歴を設定に退避する
-        For ITERATOR = 0 To Searches.SearchTerms.Length - 2
+        For termIndex = 0 To Searches.SearchTerms.Length - 2
           ' An empty entry before the end clears the whole saved history rather than keeping the
           ' entries before it. For {"a", "", "x"} the result is "" and not "a".
-          If String.IsNullOrEmpty(Searches.SearchTerms(ITERATOR)) Then
+          If String.IsNullOrEmpty(Searches.SearchTerms(termIndex)) Then
             Options.AlarmNameSearchText = ""
             Exit For
           End If
-          If ITERATOR = 0 Then
-            Options.AlarmNameSearchText = Searches.SearchTerms(ITERATOR)
+          If termIndex = 0 Then
+            Options.AlarmNameSearchText = Searches.SearchTerms(termIndex)
           Else
-            Options.AlarmNameSearchText = Options.AlarmNameSearchText & QuotedTabSeparator & Searches.SearchTerms(ITERATOR)
+            Options.AlarmNameSearchText = Options.AlarmNameSearchText & QuotedTabSeparator & Searches.SearchTerms(termIndex)
           End If
         Next
       Else
