@@ -286,18 +286,18 @@ Public Class AlarmCsvExportForm
                 '出力対象のレコードかを判定
                 '出力対象にするチェックがあり、該当するレコードならTrue
                 If CheckBoxOutPutCSVTargetEnable.Checked = True AndAlso
-                    String.Equals(ownerForm.AlarmGrid.Rows(rowIndex).Cells(4).Value.ToString, "未完了") = True Then
+                    String.Equals(ownerForm.AlarmGrid.Rows(rowIndex).Cells(AlarmForm.AlarmColumnIndex.AlarmStatus).Value.ToString, "未完了") = True Then
                     ' isTarget only ever goes from False to True across the three status checks. A
                     ' row is kept if any checked status matches the text in cell 4.
                     isTarget = True
                 End If
 
                 If CheckBoxOutPutCSVTargetDone.Checked = True AndAlso
-                    String.Equals(ownerForm.AlarmGrid.Rows(rowIndex).Cells(4).Value.ToString, "完了") = True Then
+                    String.Equals(ownerForm.AlarmGrid.Rows(rowIndex).Cells(AlarmForm.AlarmColumnIndex.AlarmStatus).Value.ToString, "完了") = True Then
                     isTarget = True
                 End If
                 If CheckBoxOutPutCSVTargetDisable.Checked = True AndAlso
-                    String.Equals(ownerForm.AlarmGrid.Rows(rowIndex).Cells(4).Value.ToString, "無効") = True Then
+                    String.Equals(ownerForm.AlarmGrid.Rows(rowIndex).Cells(AlarmForm.AlarmColumnIndex.AlarmStatus).Value.ToString, "無効") = True Then
                     isTarget = True
                 End If
                 ' The date condition can only narrow the status selection. When it is on, a row
@@ -305,7 +305,7 @@ Public Class AlarmCsvExportForm
                 If CheckBoxOutPutCSVTargetDate.Checked = True Then
                     '設定日付がパラメータ以前でないと条件を満たさない
                     If isTarget = True AndAlso
-                        Not (Date.Compare(Date.Parse(CStr(ownerForm.AlarmGrid.Rows(rowIndex).Cells(2).Value)), Me.DateTimePickerOutPutCSVTargetDate.Value) > 0) Then
+                        Not (Date.Compare(Date.Parse(CStr(ownerForm.AlarmGrid.Rows(rowIndex).Cells(AlarmForm.AlarmColumnIndex.SetDate).Value)), Me.DateTimePickerOutPutCSVTargetDate.Value) > 0) Then
                         isTarget = True
                     Else
                         isTarget = False
@@ -319,7 +319,7 @@ Public Class AlarmCsvExportForm
                     For cellIndex = 0 To ownerForm.AlarmGrid.Rows(rowIndex).Cells.Count - 1
 
                         Select Case cellIndex
-                            Case 0
+                            Case AlarmForm.AlarmColumnIndex.AlarmName
                                 'アラーム名
                                 alarmName = ownerForm.AlarmGrid.Rows(rowIndex).Cells(cellIndex).Value.ToString
                                 ' Quotes are doubled before the escape step, so a"b becomes a""b.
@@ -339,7 +339,7 @@ Public Class AlarmCsvExportForm
                                 End If
 
                                 ' With the last-column option the name is only buffered here. It
-                                ' is written at 655, after the final cell.
+                                ' is written after the final cell.
                                 If CheckBoxOutPutCSVLastColumn.Checked = False Then
                                     '最終列にアラーム名を出力しない場合
 
@@ -349,7 +349,7 @@ Public Class AlarmCsvExportForm
 
                             ' Indices 1, 2 and 7 hold the alarm, setting and completion dates.
                             ' Without DateToText they are written bare.
-                            Case 1, 2, 7
+                            Case AlarmForm.AlarmColumnIndex.AlarmDate, AlarmForm.AlarmColumnIndex.SetDate, AlarmForm.AlarmColumnIndex.CompletedDate
                                 'アラーム日付、設定日付、完了日付
                                 '日付をテキストに変換する設定の場合、値を""で括る
                                 If CheckBoxOutPutCSVDateToText.Checked = True Then

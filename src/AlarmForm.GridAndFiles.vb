@@ -49,7 +49,7 @@ Partial Public Class AlarmForm
             While i < Me.AlarmGrid.Rows.Count
                 ' Rows are matched on column 4, which is the status column in the order
                 ' BuildColumns creates.
-                If String.Equals(Me.AlarmGrid.Rows(i).Cells(4).Value.ToString, argStatus) Then
+                If String.Equals(Me.AlarmGrid.Rows(i).Cells(AlarmColumnIndex.AlarmStatus).Value.ToString, argStatus) Then
                     Me.AlarmGrid.Rows.RemoveAt(i)
                     ' Step back one so the row that shifts into index i after RemoveAt is still
                     ' checked. Without this, the second of two adjacent matching rows would be
@@ -63,13 +63,13 @@ Partial Public Class AlarmForm
             '絞り込み表示中のアラームの中で選択中のアラーム項目を消す
             i = 0
             While i < Me.DataGridViewAlarm.Rows.Count
-                If String.Equals(Me.DataGridViewAlarm.Rows(i).Cells(4).Value.ToString, argStatus) Then
+                If String.Equals(Me.DataGridViewAlarm.Rows(i).Cells(AlarmColumnIndex.AlarmStatus).Value.ToString, argStatus) Then
                     Me.DataGridViewAlarm.Rows.RemoveAt(i)
                     i -= 1
                 Else
                     ' The index is taken after earlier removals, so it stays valid for the grid as
                     ' it is after the loop. If several rows match, the last one wins.
-                    If Object.Equals(Me.DataGridViewAlarm.Rows(i).Cells(0).Value, GetAlarmNameOrDefault()) Then
+                    If Object.Equals(Me.DataGridViewAlarm.Rows(i).Cells(AlarmColumnIndex.AlarmName).Value, GetAlarmNameOrDefault()) Then
                         '検索してあるアラームを表示する場合に検索前の登録したアイテムを選択する時のインデックス
                         selectedRowIndex = i
                     End If
@@ -126,7 +126,7 @@ Partial Public Class AlarmForm
             For index = 0 To argGrid.Rows.Count - 1
                 ' This is an exact, case-sensitive match on the name column. Any exception makes
                 ' the result False.
-                If Object.Equals(argGrid.Rows(index).Cells(0).Value, argAlarmName) Then
+                If Object.Equals(argGrid.Rows(index).Cells(AlarmColumnIndex.AlarmName).Value, argAlarmName) Then
                     result = True
                     Exit For
                 End If
@@ -176,12 +176,12 @@ Partial Public Class AlarmForm
                 Next
 
                 '鳴動対象のアラームは日付カラムの背景色を変更
-                If DataService.IsAlarmDue(argGrid.Rows(row).Cells(1).Value.ToString, argGrid.Rows(row).Cells(3).Value.ToString, argGrid.Rows(row).Cells(4).Value.ToString()) Then
-                    argGrid.Rows(row).Cells(1).Style.BackColor = Color.YellowGreen
+                If DataService.IsAlarmDue(argGrid.Rows(row).Cells(AlarmColumnIndex.AlarmDate).Value.ToString, argGrid.Rows(row).Cells(AlarmColumnIndex.AlarmCycle).Value.ToString, argGrid.Rows(row).Cells(AlarmColumnIndex.AlarmStatus).Value.ToString()) Then
+                    argGrid.Rows(row).Cells(AlarmColumnIndex.AlarmDate).Style.BackColor = Color.YellowGreen
                 End If
 
                 '無効のアラームは行全体の背景色を変更
-                If argGrid.Rows(row).Cells(4).Value.ToString = "無効" Then
+                If argGrid.Rows(row).Cells(AlarmColumnIndex.AlarmStatus).Value.ToString = "無効" Then
                     For cell As Integer = 0 To argGrid.Rows(row).Cells.Count - 1
                         argGrid.Rows(row).Cells(cell).Style.BackColor = Color.LightGray
                     Next

@@ -114,10 +114,10 @@ Partial Class AlarmForm
                 Searches.GridBaseHeight = GridHeightRegistered
 
                 'アラーム一覧の列のVisibleをTrueにする
-                DataGridViewAlarm.Columns(5).Visible = True
+                DataGridViewAlarm.Columns(AlarmColumnIndex.Priority).Visible = True
                 ' Columns 5 and 6 are the priority and Any1 columns that LoadAlarmIntoEditor
                 ' reads; they are filled in both modes and only hidden here.
-                DataGridViewAlarm.Columns(6).Visible = True
+                DataGridViewAlarm.Columns(AlarmColumnIndex.Any1).Visible = True
 
                 LabelColumnAny1.Visible = True
                 TextBoxColumnAny1.Visible = True : TextBoxColumnAny1.Enabled = True
@@ -165,8 +165,8 @@ Partial Class AlarmForm
 
 
                 'アラーム一覧の列のVisibleをFalseにする
-                DataGridViewAlarm.Columns(5).Visible = False
-                DataGridViewAlarm.Columns(6).Visible = False
+                DataGridViewAlarm.Columns(AlarmColumnIndex.Priority).Visible = False
+                DataGridViewAlarm.Columns(AlarmColumnIndex.Any1).Visible = False
 
                 'アラーム一覧の項目を削除
                 LabelColumnAny1.Visible = False
@@ -442,7 +442,7 @@ Partial Class AlarmForm
                     DataGridViewAlarm.Rows.Add(r)
                     ' Object.Equals matches only a String cell with equal text. With a blank name
                     ' box, the comparison is against a freshly timestamped default.
-                    If Object.Equals(r.Cells(0).Value, GetAlarmNameOrDefault()) Then
+                    If Object.Equals(r.Cells(AlarmColumnIndex.AlarmName).Value, GetAlarmNameOrDefault()) Then
                         current_row = row
                     End If
                 Next
@@ -461,13 +461,13 @@ Partial Class AlarmForm
                         TextBoxAlarmNameSearch.Text = Searches.SearchTerms(k)
 
                         While i < DataGridViewAlarm.Rows.Count()
-                            If Not DataGridViewAlarm.Rows(i).Cells(0).Value.ToString().Contains(Searches.SearchTerms(k)) Then
+                            If Not DataGridViewAlarm.Rows(i).Cells(AlarmColumnIndex.AlarmName).Value.ToString().Contains(Searches.SearchTerms(k)) Then
                                 DataGridViewAlarm.Rows.RemoveAt(i)
                                 ' The next row moves into index i after RemoveAt, so i is stepped
                                 ' back to check it again.
                                 i -= 1
                             Else
-                                If Object.Equals(DataGridViewAlarm.Rows(i).Cells(0).Value, GetAlarmNameOrDefault()) Then
+                                If Object.Equals(DataGridViewAlarm.Rows(i).Cells(AlarmColumnIndex.AlarmName).Value, GetAlarmNameOrDefault()) Then
                                     current_row = i
                                 End If
                             End If
@@ -482,12 +482,12 @@ Partial Class AlarmForm
 
                     '検索文字列をデータグリッドビューから除去するループ
                     While i < DataGridViewAlarm.Rows.Count()
-                        If Not DataGridViewAlarm.Rows(i).Cells(0).Value.ToString().Contains(Searches.SearchTerms(Searches.SearchTerms.Length - 2)) Then
+                        If Not DataGridViewAlarm.Rows(i).Cells(AlarmColumnIndex.AlarmName).Value.ToString().Contains(Searches.SearchTerms(Searches.SearchTerms.Length - 2)) Then
                             DataGridViewAlarm.Rows.RemoveAt(i)
                             i -= 1
                         Else
 
-                            If Object.Equals(DataGridViewAlarm.Rows(i).Cells(0).Value, GetAlarmNameOrDefault()) Then
+                            If Object.Equals(DataGridViewAlarm.Rows(i).Cells(AlarmColumnIndex.AlarmName).Value, GetAlarmNameOrDefault()) Then
                                 current_row = i
                             End If
                         End If
@@ -590,13 +590,13 @@ Partial Class AlarmForm
     Private Sub LoadAlarmIntoEditor(ByVal row As Integer)
 
         Try
-            TextBoxAlarmName.Text = DataGridViewAlarm.Rows(row).Cells(0).Value.ToString()
+            TextBoxAlarmName.Text = DataGridViewAlarm.Rows(row).Cells(AlarmColumnIndex.AlarmName).Value.ToString()
             ' Columns are 0 name, 2 date, 3 cycle, 4 status, 5 priority, 6 Any1, 7 completed date.
             ' A parse error or an empty cell ends the method early, leaving the fields set so far
             ' and the buttons unchanged.
-            DateTimePickerAlarm.Value = Date.Parse(DataGridViewAlarm.Rows(row).Cells(2).Value.ToString())
+            DateTimePickerAlarm.Value = Date.Parse(DataGridViewAlarm.Rows(row).Cells(AlarmColumnIndex.SetDate).Value.ToString())
 
-            Select Case DataGridViewAlarm.Rows(row).Cells(3).Value.ToString()
+            Select Case DataGridViewAlarm.Rows(row).Cells(AlarmColumnIndex.AlarmCycle).Value.ToString()
                 Case "一回限り"
                     RadioButtonAlarmCycleOnce.Checked = True
                 Case "毎日"
@@ -614,7 +614,7 @@ Partial Class AlarmForm
                     RadioButtonAlarmCycleOnce.Checked = True
             End Select
 
-            Select Case DataGridViewAlarm.Rows(row).Cells(4).Value.ToString()
+            Select Case DataGridViewAlarm.Rows(row).Cells(AlarmColumnIndex.AlarmStatus).Value.ToString()
                 Case "未完了"
                     RadioButtonAlarmStatusEnable.Checked = True
                 Case "完了"
@@ -628,12 +628,12 @@ Partial Class AlarmForm
             End Select
 
             'アラーム情報タブではない項目と入れ替わる
-            TextBoxAlarmPriority.Text = DataGridViewAlarm.Rows(row).Cells(5).Value.ToString()
-            TextBoxAlarmAny1.Text = DataGridViewAlarm.Rows(row).Cells(6).Value.ToString()
+            TextBoxAlarmPriority.Text = DataGridViewAlarm.Rows(row).Cells(AlarmColumnIndex.Priority).Value.ToString()
+            TextBoxAlarmAny1.Text = DataGridViewAlarm.Rows(row).Cells(AlarmColumnIndex.Any1).Value.ToString()
 
             '2022/09/29
             '英語環境下でのアラームの完了予定日の日付が１２時間の設定に戻ってしまうため、強制的に２４のAMPMの設定を行う
-            DateTimePickerCompletedDate.Value = Date.Parse(DefaultDueDate(DataGridViewAlarm.Rows(row).Cells(7).Value.ToString()))
+            DateTimePickerCompletedDate.Value = Date.Parse(DefaultDueDate(DataGridViewAlarm.Rows(row).Cells(AlarmColumnIndex.CompletedDate).Value.ToString()))
 
             '2022/09/29
 
@@ -658,13 +658,13 @@ Partial Class AlarmForm
         Try
             ' This stores the raw cell text. Cell 5 goes to Priority and cell 6 to Any1, and a
             ' failing cell stops the copy with earlier fields already stored.
-            Input.Name = DataGridViewAlarm.Rows(row).Cells(0).Value.ToString()
-            Input.SetDate = DataGridViewAlarm.Rows(row).Cells(2).Value.ToString()
-            Input.Cycle = DataGridViewAlarm.Rows(row).Cells(3).Value.ToString()
-            Input.Status = DataGridViewAlarm.Rows(row).Cells(4).Value.ToString()
-            Input.Priority = DataGridViewAlarm.Rows(row).Cells(5).Value.ToString()
-            Input.Any1 = DataGridViewAlarm.Rows(row).Cells(6).Value.ToString()
-            Input.CompletedDate = DataGridViewAlarm.Rows(row).Cells(7).Value.ToString()
+            Input.Name = DataGridViewAlarm.Rows(row).Cells(AlarmColumnIndex.AlarmName).Value.ToString()
+            Input.SetDate = DataGridViewAlarm.Rows(row).Cells(AlarmColumnIndex.SetDate).Value.ToString()
+            Input.Cycle = DataGridViewAlarm.Rows(row).Cells(AlarmColumnIndex.AlarmCycle).Value.ToString()
+            Input.Status = DataGridViewAlarm.Rows(row).Cells(AlarmColumnIndex.AlarmStatus).Value.ToString()
+            Input.Priority = DataGridViewAlarm.Rows(row).Cells(AlarmColumnIndex.Priority).Value.ToString()
+            Input.Any1 = DataGridViewAlarm.Rows(row).Cells(AlarmColumnIndex.Any1).Value.ToString()
+            Input.CompletedDate = DataGridViewAlarm.Rows(row).Cells(AlarmColumnIndex.CompletedDate).Value.ToString()
         Catch ex As Exception
         End Try
 

@@ -186,7 +186,7 @@ Partial Public Class AlarmForm
           ' AlarmGrid holds the full list and column 4 holds the status. Only open rows are
           ' copied.
           For iLoop = 0 To AlarmGrid.Rows.Count - 1
-            If String.Equals(AlarmGrid.Rows(iLoop).Cells(4).Value.ToString(), "未完了") Then
+            If String.Equals(AlarmGrid.Rows(iLoop).Cells(AlarmColumnIndex.AlarmStatus).Value.ToString(), "未完了") Then
               'データグリッドビューに1行追加する
               viewGridAlarm = New DataGridViewRow
               ' Values are copied into new cells because a row object can belong to only one
@@ -198,7 +198,7 @@ Partial Public Class AlarmForm
               Next
               Me.DataGridViewAlarm.Rows.Add(viewGridAlarm)
               '選択行を記録する
-              If Object.Equals(DataGridViewAlarm.Rows(i).Cells(0).Value, GetAlarmNameOrDefault()) Then
+              If Object.Equals(DataGridViewAlarm.Rows(i).Cells(AlarmColumnIndex.AlarmName).Value, GetAlarmNameOrDefault()) Then
                 ' 選択中のアラームが見つかったら行Indexを保存しておく
                 select_row_idx = i
               End If
@@ -211,7 +211,7 @@ Partial Public Class AlarmForm
         Else
           ' 検索条件なしのところまで戻す
           While i < Me.DataGridViewAlarm.Rows.Count
-            If Not String.Equals(Me.DataGridViewAlarm.Rows(i).Cells(4).Value.ToString(), "未完了") Then
+            If Not String.Equals(Me.DataGridViewAlarm.Rows(i).Cells(AlarmColumnIndex.AlarmStatus).Value.ToString(), "未完了") Then
               ' 未完了以外を削除
               Me.DataGridViewAlarm.Rows.RemoveAt(i)
               ' RemoveAt shifts later rows up by one, so i is stepped back to revisit the same
@@ -219,7 +219,7 @@ Partial Public Class AlarmForm
               ' former second row.
               i = i - 1
             Else
-              If Object.Equals(DataGridViewAlarm.Rows(i).Cells(0).Value, GetAlarmNameOrDefault()) Then
+              If Object.Equals(DataGridViewAlarm.Rows(i).Cells(AlarmColumnIndex.AlarmName).Value, GetAlarmNameOrDefault()) Then
                 ' 選択中のアラームが見つかったら行Indexを保存しておく
                 select_row_idx = i
               End If
@@ -245,7 +245,7 @@ Partial Public Class AlarmForm
           Next
           Me.DataGridViewAlarm.Rows.Add(viewGridAlarm)
           '選択行を記録する
-          If Object.Equals(DataGridViewAlarm.Rows(i).Cells(0).Value, GetAlarmNameOrDefault()) Then
+          If Object.Equals(DataGridViewAlarm.Rows(i).Cells(AlarmColumnIndex.AlarmName).Value, GetAlarmNameOrDefault()) Then
             ' 選択中のアラームが見つかったら行Indexを保存しておく
             select_row_idx = i
           End If

@@ -2,8 +2,8 @@ Partial Class AlarmForm
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Zero-based positions of the eight grid columns, listed in the same order as the column
-    ''' fields above. If columns are added, removed or reordered, change these values too, or code
+    ''' Zero-based positions of the eight grid columns, in the same order as the column fields in
+    ''' AlarmForm.vb. If columns are added, removed or reordered, change these values too, or code
     ''' that indexes cells through this enum will read the wrong column.
     ''' </summary>
     Friend Enum AlarmColumnIndex As Integer

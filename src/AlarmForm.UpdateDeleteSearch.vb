@@ -37,7 +37,7 @@ Partial Public Class AlarmForm
                 ' There is no Exit For. Every row whose name equals the old name gets the new
                 ' values.
                 For i1 As Integer = 0 To AlarmGrid.Rows.Count - 1
-                    If Object.Equals(AlarmGrid.Rows(i1).Cells(0).Value, Input.Name) Then
+                    If Object.Equals(AlarmGrid.Rows(i1).Cells(AlarmColumnIndex.AlarmName).Value, Input.Name) Then
 
                         ' Renaming to a name that already exists in the full list is refused.
                         ' Keeping the same name passes. And evaluates both sides.
@@ -48,20 +48,20 @@ Partial Public Class AlarmForm
                             Exit Sub
                         End If
 
-                        AlarmGrid.Rows(i1).Cells(0).Value = GetAlarmNameOrDefault()
+                        AlarmGrid.Rows(i1).Cells(AlarmColumnIndex.AlarmName).Value = GetAlarmNameOrDefault()
 
                         Dim nextAlarm As AlarmManager.DateStatusPair
                         ' Cell layout is 0 name, 1 next date, 2 base date, 3 cycle, 4 status, 5
                         ' priority, 6 Any1, 7 completed date.
                         nextAlarm = DataService.ComputeNextAlarmDate(DateTimePickerAlarm.Value.ToShortDateString(), GetCycleSelection(), GetStatusSelection())
-                        AlarmGrid.Rows(i1).Cells(1).Value = nextAlarm.Date
-                        AlarmGrid.Rows(i1).Cells(2).Value = DateTimePickerAlarm.Value.ToShortDateString()
-                        AlarmGrid.Rows(i1).Cells(3).Value = GetCycleSelection()
+                        AlarmGrid.Rows(i1).Cells(AlarmColumnIndex.AlarmDate).Value = nextAlarm.Date
+                        AlarmGrid.Rows(i1).Cells(AlarmColumnIndex.SetDate).Value = DateTimePickerAlarm.Value.ToShortDateString()
+                        AlarmGrid.Rows(i1).Cells(AlarmColumnIndex.AlarmCycle).Value = GetCycleSelection()
 
-                        AlarmGrid.Rows(i1).Cells(4).Value = nextAlarm.Status
-                        AlarmGrid.Rows(i1).Cells(5).Value = RemoveLineBreaks(TextBoxAlarmPriority.Text)
-                        AlarmGrid.Rows(i1).Cells(6).Value = RemoveLineBreaks(TextBoxAlarmAny1.Text)
-                        AlarmGrid.Rows(i1).Cells(7).Value = ResolveDisplayDate(DateTimePickerCompletedDate.Value.ToShortDateString())
+                        AlarmGrid.Rows(i1).Cells(AlarmColumnIndex.AlarmStatus).Value = nextAlarm.Status
+                        AlarmGrid.Rows(i1).Cells(AlarmColumnIndex.Priority).Value = RemoveLineBreaks(TextBoxAlarmPriority.Text)
+                        AlarmGrid.Rows(i1).Cells(AlarmColumnIndex.Any1).Value = RemoveLineBreaks(TextBoxAlarmAny1.Text)
+                        AlarmGrid.Rows(i1).Cells(AlarmColumnIndex.CompletedDate).Value = ResolveDisplayDate(DateTimePickerCompletedDate.Value.ToShortDateString())
 
                     End If
                 Next
@@ -70,20 +70,20 @@ Partial Public Class AlarmForm
                 ' unchanged, so they are matched by the old name again.
                 For i2 As Integer = 0 To DataGridViewAlarm.Rows.Count - 1
 
-                    If Object.Equals(DataGridViewAlarm.Rows(i2).Cells(0).Value, Input.Name) Then
+                    If Object.Equals(DataGridViewAlarm.Rows(i2).Cells(AlarmColumnIndex.AlarmName).Value, Input.Name) Then
 
-                        DataGridViewAlarm.Rows(i2).Cells(0).Value = GetAlarmNameOrDefault()
+                        DataGridViewAlarm.Rows(i2).Cells(AlarmColumnIndex.AlarmName).Value = GetAlarmNameOrDefault()
                         '03.10.2019
                         Dim nextAlarm As AlarmManager.DateStatusPair
                         nextAlarm = DataService.ComputeNextAlarmDate(DateTimePickerAlarm.Value.ToShortDateString(), GetCycleSelection(), GetStatusSelection())
-                        DataGridViewAlarm.Rows(i2).Cells(1).Value = nextAlarm.Date
-                        DataGridViewAlarm.Rows(i2).Cells(2).Value = DateTimePickerAlarm.Value.ToShortDateString()
-                        DataGridViewAlarm.Rows(i2).Cells(3).Value = GetCycleSelection()
+                        DataGridViewAlarm.Rows(i2).Cells(AlarmColumnIndex.AlarmDate).Value = nextAlarm.Date
+                        DataGridViewAlarm.Rows(i2).Cells(AlarmColumnIndex.SetDate).Value = DateTimePickerAlarm.Value.ToShortDateString()
+                        DataGridViewAlarm.Rows(i2).Cells(AlarmColumnIndex.AlarmCycle).Value = GetCycleSelection()
 
-                        DataGridViewAlarm.Rows(i2).Cells(4).Value = nextAlarm.Status
-                        DataGridViewAlarm.Rows(i2).Cells(5).Value = RemoveLineBreaks(TextBoxAlarmPriority.Text)
-                        DataGridViewAlarm.Rows(i2).Cells(6).Value = RemoveLineBreaks(TextBoxAlarmAny1.Text)
-                        DataGridViewAlarm.Rows(i2).Cells(7).Value = ResolveDisplayDate(DateTimePickerCompletedDate.Value.ToShortDateString())
+                        DataGridViewAlarm.Rows(i2).Cells(AlarmColumnIndex.AlarmStatus).Value = nextAlarm.Status
+                        DataGridViewAlarm.Rows(i2).Cells(AlarmColumnIndex.Priority).Value = RemoveLineBreaks(TextBoxAlarmPriority.Text)
+                        DataGridViewAlarm.Rows(i2).Cells(AlarmColumnIndex.Any1).Value = RemoveLineBreaks(TextBoxAlarmAny1.Text)
+                        DataGridViewAlarm.Rows(i2).Cells(AlarmColumnIndex.CompletedDate).Value = ResolveDisplayDate(DateTimePickerCompletedDate.Value.ToShortDateString())
 
                         '20.02.2021
                         LoadAlarmIntoEditor(i2)
@@ -159,7 +159,7 @@ Partial Public Class AlarmForm
             If alarmExists Then
 
                 For i As Integer = 0 To AlarmGrid.Rows.Count - 1
-                    If Object.Equals(AlarmGrid.Rows(i).Cells(0).Value, alarmName) Then
+                    If Object.Equals(AlarmGrid.Rows(i).Cells(AlarmColumnIndex.AlarmName).Value, alarmName) Then
                         AlarmGrid.Rows.RemoveAt(i)
                         ' RemoveAt shifts later rows up, while the For bound was fixed at the
                         ' start. Leaving the loop also means only the first match is removed.
@@ -168,7 +168,7 @@ Partial Public Class AlarmForm
                 Next
 
                 For i As Integer = 0 To DataGridViewAlarm.Rows.Count - 1
-                    If Object.Equals(DataGridViewAlarm.Rows(i).Cells(0).Value, alarmName) Then
+                    If Object.Equals(DataGridViewAlarm.Rows(i).Cells(AlarmColumnIndex.AlarmName).Value, alarmName) Then
                         DataGridViewAlarm.Rows.RemoveAt(i)
                         Exit For
                     End If
@@ -254,7 +254,7 @@ Partial Public Class AlarmForm
 
                 DataGridViewAlarm.Rows.Add(DataGridViewRow)
 
-                If Object.Equals(DataGridViewRow.Cells(0).Value, GetAlarmNameOrDefault()) Then
+                If Object.Equals(DataGridViewRow.Cells(AlarmColumnIndex.AlarmName).Value, GetAlarmNameOrDefault()) Then
                     ' Every row is copied in order, so the index in the full list is also the
                     ' index in the shown list.
                     iRowIndex = i
@@ -517,7 +517,7 @@ Partial Public Class AlarmForm
                 Dim DataGridViewRow As DataGridViewRow = New DataGridViewRow()
 
                 '09.01.2024
-                If DataService.IsAlarmDue(AlarmGrid.Rows(y).Cells(1).Value.ToString, AlarmGrid.Rows(y).Cells(3).Value.ToString, AlarmGrid.Rows(y).Cells(4).Value.ToString) Then
+                If DataService.IsAlarmDue(AlarmGrid.Rows(y).Cells(AlarmColumnIndex.AlarmDate).Value.ToString, AlarmGrid.Rows(y).Cells(AlarmColumnIndex.AlarmCycle).Value.ToString, AlarmGrid.Rows(y).Cells(AlarmColumnIndex.AlarmStatus).Value.ToString) Then
 
                     For i1 As Integer = 0 To AlarmGrid.Rows(y).Cells.Count - 1
 
@@ -532,7 +532,7 @@ Partial Public Class AlarmForm
                     x = x + 1
                     DataGridViewAlarm.Rows.Add(DataGridViewRow)
 
-                    If Object.Equals(DataGridViewRow.Cells(0).Value, GetAlarmNameOrDefault()) Then
+                    If Object.Equals(DataGridViewRow.Cells(AlarmColumnIndex.AlarmName).Value, GetAlarmNameOrDefault()) Then
                         iRowIndex = x
                     End If
 

@@ -42,7 +42,7 @@ Public Class AlarmForm2
 
             ' The priority and person fields are shown and editable only when the owner's
             ' priority column is shown, which SetRegistMode sets and the modal loop leaves alone.
-            If mParent.DataGridViewAlarm.Columns(5).Visible Then
+            If mParent.DataGridViewAlarm.Columns(AlarmForm.AlarmColumnIndex.Priority).Visible Then
                 LabelAlarmPriority.Visible = True
                 TextBoxAlarmPriority.Visible = True
                 TextBoxAlarmPriority.Enabled = True
@@ -128,22 +128,22 @@ Public Class AlarmForm2
 
                             ' Name is the text of cell 0 when loaded, so a row matches only while
                             ' cell 0 still holds that same string.
-                            If Object.Equals(mParent.AlarmGrid.Rows(j).Cells(0).Value, mAlarm(i).Name) Then
+                            If Object.Equals(mParent.AlarmGrid.Rows(j).Cells(AlarmForm.AlarmColumnIndex.AlarmName).Value, mAlarm(i).Name) Then
 
                                 ' The date and status cells get the values recomputed from the
                                 ' picker date, cycle and status, not the stored Date and Status.
                                 alarm = mParent.DataService.ComputeNextAlarmDate(mAlarm(i).SetDate, mAlarm(i).Cycle, mAlarm(i).Status)
 
                                 ' Cells 0 to 7 must keep the layout read by SetAlarmList.
-                                mParent.AlarmGrid.Rows(j).Cells(0).Value = mUnique(i)
+                                mParent.AlarmGrid.Rows(j).Cells(AlarmForm.AlarmColumnIndex.AlarmName).Value = mUnique(i)
 
-                                mParent.AlarmGrid.Rows(j).Cells(1).Value = alarm.Date
-                                mParent.AlarmGrid.Rows(j).Cells(2).Value = mAlarm(i).SetDate
-                                mParent.AlarmGrid.Rows(j).Cells(3).Value = mAlarm(i).Cycle
-                                mParent.AlarmGrid.Rows(j).Cells(4).Value = alarm.Status
-                                mParent.AlarmGrid.Rows(j).Cells(5).Value = mAlarm(i).Priority
-                                mParent.AlarmGrid.Rows(j).Cells(6).Value = mAlarm(i).Any1
-                                mParent.AlarmGrid.Rows(j).Cells(7).Value = mAlarm(i).CompletedDate
+                                mParent.AlarmGrid.Rows(j).Cells(AlarmForm.AlarmColumnIndex.AlarmDate).Value = alarm.Date
+                                mParent.AlarmGrid.Rows(j).Cells(AlarmForm.AlarmColumnIndex.SetDate).Value = mAlarm(i).SetDate
+                                mParent.AlarmGrid.Rows(j).Cells(AlarmForm.AlarmColumnIndex.AlarmCycle).Value = mAlarm(i).Cycle
+                                mParent.AlarmGrid.Rows(j).Cells(AlarmForm.AlarmColumnIndex.AlarmStatus).Value = alarm.Status
+                                mParent.AlarmGrid.Rows(j).Cells(AlarmForm.AlarmColumnIndex.Priority).Value = mAlarm(i).Priority
+                                mParent.AlarmGrid.Rows(j).Cells(AlarmForm.AlarmColumnIndex.Any1).Value = mAlarm(i).Any1
+                                mParent.AlarmGrid.Rows(j).Cells(AlarmForm.AlarmColumnIndex.CompletedDate).Value = mAlarm(i).CompletedDate
 
                             End If
                         Next
@@ -152,19 +152,19 @@ Public Class AlarmForm2
                         ' と同じ値があれば文字列を上書きする
                         For j As Integer = 0 To mParent.DataGridViewAlarm.Rows.Count - 1
 
-                            If Object.Equals(mParent.DataGridViewAlarm.Rows(j).Cells(0).Value, mAlarm(i).Name) Then
+                            If Object.Equals(mParent.DataGridViewAlarm.Rows(j).Cells(AlarmForm.AlarmColumnIndex.AlarmName).Value, mAlarm(i).Name) Then
 
                                 alarm = mParent.DataService.ComputeNextAlarmDate(mAlarm(i).SetDate, mAlarm(i).Cycle, mAlarm(i).Status)
 
-                                mParent.DataGridViewAlarm.Rows(j).Cells(0).Value = mUnique(i)
+                                mParent.DataGridViewAlarm.Rows(j).Cells(AlarmForm.AlarmColumnIndex.AlarmName).Value = mUnique(i)
 
-                                mParent.DataGridViewAlarm.Rows(j).Cells(1).Value = alarm.Date
-                                mParent.DataGridViewAlarm.Rows(j).Cells(2).Value = mAlarm(i).SetDate
-                                mParent.DataGridViewAlarm.Rows(j).Cells(3).Value = mAlarm(i).Cycle
-                                mParent.DataGridViewAlarm.Rows(j).Cells(4).Value = alarm.Status
-                                mParent.DataGridViewAlarm.Rows(j).Cells(5).Value = mAlarm(i).Priority
-                                mParent.DataGridViewAlarm.Rows(j).Cells(6).Value = mAlarm(i).Any1
-                                mParent.DataGridViewAlarm.Rows(j).Cells(7).Value = mAlarm(i).CompletedDate
+                                mParent.DataGridViewAlarm.Rows(j).Cells(AlarmForm.AlarmColumnIndex.AlarmDate).Value = alarm.Date
+                                mParent.DataGridViewAlarm.Rows(j).Cells(AlarmForm.AlarmColumnIndex.SetDate).Value = mAlarm(i).SetDate
+                                mParent.DataGridViewAlarm.Rows(j).Cells(AlarmForm.AlarmColumnIndex.AlarmCycle).Value = mAlarm(i).Cycle
+                                mParent.DataGridViewAlarm.Rows(j).Cells(AlarmForm.AlarmColumnIndex.AlarmStatus).Value = alarm.Status
+                                mParent.DataGridViewAlarm.Rows(j).Cells(AlarmForm.AlarmColumnIndex.Priority).Value = mAlarm(i).Priority
+                                mParent.DataGridViewAlarm.Rows(j).Cells(AlarmForm.AlarmColumnIndex.Any1).Value = mAlarm(i).Any1
+                                mParent.DataGridViewAlarm.Rows(j).Cells(AlarmForm.AlarmColumnIndex.CompletedDate).Value = mAlarm(i).CompletedDate
 
                             End If
                         Next
@@ -488,17 +488,17 @@ Public Class AlarmForm2
             For i As Integer = 0 To grid.RowCount - 1
                 ' Cells 1, 3 and 4 decide whether a row is due. An empty cell makes ToString
                 ' throw, which ends the loop and leaves the remaining slots unset.
-                If mParent.DataService.IsAlarmDue(grid.Rows(i).Cells(1).Value.ToString(), grid.Rows(i).Cells(3).Value.ToString(), grid.Rows(i).Cells(4).Value.ToString()) Then
+                If mParent.DataService.IsAlarmDue(grid.Rows(i).Cells(AlarmForm.AlarmColumnIndex.AlarmDate).Value.ToString(), grid.Rows(i).Cells(AlarmForm.AlarmColumnIndex.AlarmCycle).Value.ToString(), grid.Rows(i).Cells(AlarmForm.AlarmColumnIndex.AlarmStatus).Value.ToString()) Then
                     ' Name keeps the loaded name, which finds the row again on close.
-                    unique(index) = grid.Rows(i).Cells(0).Value.ToString()
-                    alarm(index).Name = grid.Rows(i).Cells(0).Value.ToString()
-                    alarm(index).Date = grid.Rows(i).Cells(1).Value.ToString()
-                    alarm(index).SetDate = grid.Rows(i).Cells(2).Value.ToString()
-                    alarm(index).Cycle = grid.Rows(i).Cells(3).Value.ToString()
-                    alarm(index).Status = grid.Rows(i).Cells(4).Value.ToString()
-                    alarm(index).Priority = grid.Rows(i).Cells(5).Value.ToString()
-                    alarm(index).Any1 = grid.Rows(i).Cells(6).Value.ToString()
-                    alarm(index).CompletedDate = grid.Rows(i).Cells(7).Value.ToString()
+                    unique(index) = grid.Rows(i).Cells(AlarmForm.AlarmColumnIndex.AlarmName).Value.ToString()
+                    alarm(index).Name = grid.Rows(i).Cells(AlarmForm.AlarmColumnIndex.AlarmName).Value.ToString()
+                    alarm(index).Date = grid.Rows(i).Cells(AlarmForm.AlarmColumnIndex.AlarmDate).Value.ToString()
+                    alarm(index).SetDate = grid.Rows(i).Cells(AlarmForm.AlarmColumnIndex.SetDate).Value.ToString()
+                    alarm(index).Cycle = grid.Rows(i).Cells(AlarmForm.AlarmColumnIndex.AlarmCycle).Value.ToString()
+                    alarm(index).Status = grid.Rows(i).Cells(AlarmForm.AlarmColumnIndex.AlarmStatus).Value.ToString()
+                    alarm(index).Priority = grid.Rows(i).Cells(AlarmForm.AlarmColumnIndex.Priority).Value.ToString()
+                    alarm(index).Any1 = grid.Rows(i).Cells(AlarmForm.AlarmColumnIndex.Any1).Value.ToString()
+                    alarm(index).CompletedDate = grid.Rows(i).Cells(AlarmForm.AlarmColumnIndex.CompletedDate).Value.ToString()
                     index += 1
                 End If
             Next
@@ -641,7 +641,7 @@ Public Class AlarmForm2
             ' The alarms that are not due are checked in the owner's full list; a row that holds a
             ' due alarm's loaded name is one of this dialog's own and was checked above.
             For Each row As DataGridViewRow In mParent.AlarmGrid.Rows
-                If Object.Equals(row.Cells(0).Value, name) AndAlso Not mAlarm.Any(Function(alarm) Object.Equals(alarm.Name, name)) Then result = True
+                If Object.Equals(row.Cells(AlarmForm.AlarmColumnIndex.AlarmName).Value, name) AndAlso Not mAlarm.Any(Function(alarm) Object.Equals(alarm.Name, name)) Then result = True
             Next
         Catch ex As Exception
         End Try

@@ -790,7 +790,7 @@ Public Class AlarmManager
             For i As Integer = 0 To grid.RowCount - 1
                 ' Cells 1, 3 and 4 hold the date, frequency and status. A cell whose Value is
                 ' Nothing makes ToString throw, and the catch returns the count of rows before it.
-                If IsAlarmDue(grid.Rows(i).Cells(1).Value.ToString, grid.Rows(i).Cells(3).Value.ToString, grid.Rows(i).Cells(4).Value.ToString) Then
+                If IsAlarmDue(grid.Rows(i).Cells(AlarmForm.AlarmColumnIndex.AlarmDate).Value.ToString, grid.Rows(i).Cells(AlarmForm.AlarmColumnIndex.AlarmCycle).Value.ToString, grid.Rows(i).Cells(AlarmForm.AlarmColumnIndex.AlarmStatus).Value.ToString) Then
                     dueCount += 1
                 End If
             Next
