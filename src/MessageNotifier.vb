@@ -31,11 +31,11 @@ Friend Class MessageNotifier
     ''' 文字列をファイル保存用に変換する
     ''' </summary>
     ''' <param name="text">変換する文字列</param>
-    ''' <param name="flag">True なら UTF-8 の Base64 にする。False ならそのまま返す</param>
-    Friend Function EncodeText(text As String, Optional flag As Boolean = False) As String
+    ''' <param name="useBase64">True なら UTF-8 の Base64 にする。False ならそのまま返す</param>
+    Friend Function EncodeText(text As String, Optional useBase64 As Boolean = False) As String
         Dim result As String = text
         Try
-            If flag Then
+            If useBase64 Then
                 result = Convert.ToBase64String(Encoding.UTF8.GetBytes(text))
             End If
         Catch ex As Exception
@@ -47,12 +47,12 @@ Friend Class MessageNotifier
     ''' ファイル保存用に変換された文字列を元に戻す
     ''' </summary>
     ''' <param name="text">変換された文字列</param>
-    ''' <param name="flag">True なら UTF-8 の Base64 として戻す。False ならそのまま返す</param>
+    ''' <param name="useBase64">True なら UTF-8 の Base64 として戻す。False ならそのまま返す</param>
     ''' <remarks>Base64 として読めない文字列はそのまま返す</remarks>
-    Friend Function DecodeText(text As String, Optional flag As Boolean = False) As String
+    Friend Function DecodeText(text As String, Optional useBase64 As Boolean = False) As String
         Dim result As String = text
         Try
-            If flag Then
+            If useBase64 Then
                 result = Encoding.UTF8.GetString(Convert.FromBase64String(text))
             End If
         Catch ex As Exception
