@@ -264,7 +264,9 @@ Public Class MainWindowTests
                 If Not ended Then program.Kill()
                 Assert.True(ended)
                 Assert.Equal(0, program.ExitCode)
-                Assert.Equal("", errors.Result)
+                ' Mono's X11 driver now and then fails to set up the X input method and says so;
+                ' that line is not the program's.
+                Assert.Equal("", errors.Result.Replace("Could not set X locale modifiers" & vbLf, ""))
             End Using
         End Using
     End Sub
