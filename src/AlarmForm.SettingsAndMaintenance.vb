@@ -278,7 +278,7 @@ Partial Public Class AlarmForm
 
     'フィルター初期設定状態にする
     Try
-      ' A SearchTerms of length 1 holds no history. Length - 2 indexes the last entry before the
+      ' SearchTerms of length 1 holds no history. Length - 2 indexes the last entry before the
       ' trailing slot.
       If Not Searches.SearchTerms.Length = 1 Then
         If Not Searches.IsLoading Then
